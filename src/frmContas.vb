@@ -1,0 +1,157 @@
+Public Class frmContas
+    Inherits System.Windows.Forms.Form
+
+    ' Define os campos da grelha de contas.
+
+    Enum campos
+        ID
+        DESCRICAO
+        PASSWORD
+    End Enum
+
+    Private dt As New DataTable()
+    Private dv As New DataView()
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+
+        ' A partir da BD de recursos, adiciona valores às etiquetas.
+        dgContas.CaptionText = recursos.GetString("frmContas.dgContas.CaptionText")
+        btCriarConta.Text = recursos.GetString("frmContas.btCriarConta.Text")
+        btAbrirConta.Text = recursos.GetString("frmContas.btAbrirConta.Text")
+        btApagarConta.Text = recursos.GetString("frmContas.btApagarConta.Text")
+        Label1.Text = recursos.GetString("frmContas.Label1.Text")
+        Label2.Text = recursos.GetString("frmContas.Label2.Text")
+        Me.Text = recursos.GetString("frmContas.Text")
+    End Sub
+
+    'Preenche a ligação à tabela de contas.
+    Private Sub Ligacoes()
+        Me.OleDbContas.SelectCommand.Connection = DbLigacao
+    End Sub
+
+    ' Coloca o foco na grelha de contas.
+    Private Sub frmContas_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.dgContas.Select()
+    End Sub
+
+    ' Permite abrir a conta seleccionada com a tecla [ENTER].
+    Private Sub dgContas_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgContas.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            Me.dgContas.Select(Me.dgContas.CurrentRowIndex)
+            btAbrirConta.PerformClick()
+        End If
+    End Sub
+
+    Public Sub PreencheGrid()
+        Ligacoes()
+        dt.Clear()
+        dt.TableName = "contas"
+        dv.Table = dt
+        dv.AllowDelete = False
+        dv.AllowEdit = False
+        dv.AllowNew = False
+        OleDbContas.Fill(dt)
+        dgContas.DataSource = dv
+
+        ' Posiciona o cursor no primeiro registo da grelha.
+        If dv.Count > 0 Then dgContas.CurrentRowIndex = 0
+
+        ' Activa os botões de acções correspondentes a uma conta.
+        MudaBotoes(True)
+    End Sub
+
+    ' Esta rotina permite modificar o estado de acessibilidade dos botões.
+    Private Sub MudaBotoes(ByVal estado As Boolean)
+        Me.btCriarConta.Focus()      ' Coloca o Focus no botão 'Criar'.
+        Me.btAbrirConta.Enabled = estado
+        Me.btApagarConta.Enabled = estado
+    End Sub
+
+    Private Sub btAbrirConta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAbrirConta.Click
+        If dgContas.CurrentRowIndex >= 0 Then
+            ' Coloca os dados da conta escolhida num objecto temporário.
+            gConta.codigo = Me.dgContas.Item(Me.dgContas.CurrentRowIndex, campos.ID)
+            gConta.password = Me.dgContas.Item(Me.dgContas.CurrentRowIndex, campos.PASSWORD)
+
+            If Not gConta.password.Equals("") Then
+                ' A conta possui password e por esta razão deve ser verificada.
+
+                ' Recolhe a password associada à conta a aceder.
+                Dim dlg As New frmPasswordAsk()
+                dlg.ShowDialog()
+
+                ' Verifica se o utilizador acertou na password.
+                If dlg.acertou = False Then
+                    MsgBox(recursos.GetString("frmContas.PassErrada"))
+                    Exit Sub
+                End If
+            End If
+
+            ' Carrega a conta seleccionada.
+            gConta.Carrega()
+
+            ' Activa a janela principal da conta.
+            frm2.AbrirConta()
+
+            Me.Close()
+        End If
+    End Sub
+
+    Private Sub btApagarConta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btApagarConta.Click
+        If dgContas.CurrentRowIndex >= 0 Then
+            Dim resposta As MsgBoxResult
+            resposta = MsgBox(recursos.GetString("frmContas.RemoverConta") + "'" + Trim(dgContas(dgContas.CurrentRowIndex, campos.DESCRICAO)) + "'?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton1)
+
+            If resposta = MsgBoxResult.Yes Then
+                ApagarConta(dgContas(dgContas.CurrentRowIndex, campos.ID))
+            End If
+        End If
+    End Sub
+
+    Private Sub ApagarConta(ByVal x As Short)
+        Dim Comando As New OleDb.OleDbCommand
+
+        Comando.Connection = DbLigacao
+
+        ' Abre a ligação à base de dados.
+        DbLigacao.Open()
+
+        ' Remove todos os movimentos, tipos e utilizadores da conta e depois apaga-a.
+
+        ' Apaga todos os movimentos associados à conta.
+        Comando.CommandText = "delete * from Movimentos where conta = " & CStr(x)
+        Comando.ExecuteNonQuery()
+
+        ' Apaga todos os tipos associados à conta.
+        Comando.CommandText = "delete * from Tipos where conta = " & CStr(x)
+        Comando.ExecuteNonQuery()
+
+        ' Apaga todos os utilizadores associados à conta.
+        Comando.CommandText = "delete * from Utilizadores where conta = " & CStr(x)
+        Comando.ExecuteNonQuery()
+
+        'Depois apaga-se a conta
+        Comando.CommandText = "delete * from Contas where ID = " & CStr(x)
+        Comando.ExecuteNonQuery()
+
+        ' Fecha a ligação à base de dados.
+        DbLigacao.Close()
+
+        'Mandar Mensagem
+        MsgBox(recursos.GetString("frmContas.RemoverSucesso"), MsgBoxStyle.Information)
+
+        'Actualizar a grelha
+        Me.PreencheGrid()
+    End Sub
+
+    Private Sub btCriarConta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btCriarConta.Click
+        Dim dlg As New frmCriarContas()
+        dlg.ShowDialog()
+    End Sub
+End Class
