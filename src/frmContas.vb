@@ -28,6 +28,10 @@ Public Class frmContas
         Label1.Text = recursos.GetString("frmContas.Label1.Text")
         Label2.Text = recursos.GetString("frmContas.Label2.Text")
         Me.Text = recursos.GetString("frmContas.Text")
+
+        ' Mono's DataGrid takes a CurrentRowIndex only once its window exists, and Main fills the
+        ' grid before the first Show.
+        Dim janela As IntPtr = dgContas.Handle
     End Sub
 
     'Preenche a ligação à tabela de contas.

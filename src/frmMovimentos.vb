@@ -120,4 +120,182 @@ Partial Friend Class frmMovimentos
     Friend WithEvents menuEditaUtil As System.Windows.Forms.ContextMenu
     Friend WithEvents grdLogin As SoftBanking.DataGridBrowser.DataGridNoActiveCellColumn
 
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+        UT_LIMPAR = recursos.GetString("frmMovimentos.UT_LIMPAR")
+        CAT_LIMPAR = recursos.GetString("frmMovimentos.CAT_LIMPAR")
+        btMore.Text = recursos.GetString("frmMovimentos.btMore.Text")
+    End Sub
+
+    ''' <summary>
+    ''' No account is open: everything that works on one is disabled and the grid is emptied.
+    ''' </summary>
+    Public Sub frmEstadoFechado()
+        Me.Text = strCaption
+        grdMovimentos.DataSource = Nothing
+        txtSaldo.Text = ""
+        txtMovimentos.Text = ""
+        tvCategorias.Nodes.Clear()
+        tvUtilizadores.Nodes.Clear()
+        EstadoConta(False)
+    End Sub
+
+    Private Sub EstadoConta(ByVal aberta As Boolean)
+        ContasSalvar.Enabled = aberta
+        ContasFechar.Enabled = aberta
+        ContasExportarDados.Enabled = aberta
+        opcoesAlterarPass.Enabled = aberta
+        tbContasSalvar.Enabled = aberta
+        tbMovInserir.Enabled = aberta
+        tbMovEditar.Enabled = aberta
+        tbMovRemover.Enabled = aberta
+        tbImportarMovimentos.Enabled = aberta
+        tbGraficos.Enabled = aberta
+        pOpcoes.Enabled = aberta
+        pnOpcoes2.Enabled = aberta
+    End Sub
+
+    ''' <summary>
+    ''' Fills the window from gConta, just loaded by Carrega: trees, menus, grid, balance and the
+    ''' general data. Every filter starts with all movements.
+    ''' </summary>
+    Public Sub AbrirConta()
+        Me.Text = strCaption & " - " & gConta.DS.Contas(0).Item("descrição")
+        MudarMovimentosAlterados(False)
+        CategoriasRefresh()
+        UtilizadoresRefresh()
+        frmMov.Inicializa()
+        BindCampos()
+        filtroMovimentos = ""
+        filtroCategorias = frmCategoria.Devolve()
+        filtroUtilizadores = frmUtilizador.Devolve()
+        chkDatas.Checked = False
+        chkCategorias.Checked = False
+        chkUtilizadores.Checked = False
+        grdMovimentos.DataSource = gConta.DVMovimentos
+        Filtra(gConta.DVMovimentos)
+        EstadoConta(True)
+        tbOpcoes_ButtonClick(tbOpcoes, New ToolBarButtonClickEventArgs(tbMovimentos))
+    End Sub
+
+    ''' <summary>
+    ''' Builds the grid's RowFilter from the date, category and user filters whose check boxes are
+    ''' ticked. Movements changed since the last save (filtroMovimentos) stay visible.
+    ''' </summary>
+    Public Sub Filtra(ByVal dv As DataView)
+        Dim filtro As String = ""
+        If chkDatas.Checked Then filtro = filtroDatas
+        If chkCategorias.Checked Then filtro = IIf(filtro = "", "", filtro & " and ") & filtroCategorias
+        If chkUtilizadores.Checked Then filtro = IIf(filtro = "", "", filtro & " and ") & filtroUtilizadores
+        If filtro <> "" And filtroMovimentos <> "" Then
+            filtro = "(" & filtro & ") or ID in (" & Mid(filtroMovimentos, 1, Len(filtroMovimentos) - 1) & ")"
+        End If
+        dv.RowFilter = filtro
+        CalculaSaldo()
+    End Sub
+
+    ''' <summary>
+    ''' Running balance of the grid's movements in date order, into their saldo column, with the
+    ''' count and the final balance in txtMovimentos and txtSaldo.
+    ''' </summary>
+    Public Sub CalculaSaldo()
+        Dim saldo As Decimal = 0
+        Dim dv As DataView = gConta.DVMovimentos
+        For i As Integer = 0 To dv.Count - 1
+            Dim linha As DataRow = dv(i).Row
+            Dim estado As DataRowState = linha.RowState
+            If Not IsDBNull(linha("credito")) Then saldo += linha("credito")
+            If Not IsDBNull(linha("debito")) Then saldo -= linha("debito")
+            linha("saldo") = saldo
+            ' saldo is not stored, so a row that had no change keeps none.
+            If estado = DataRowState.Unchanged Then linha.AcceptChanges()
+        Next
+        txtMovimentos.Text = CStr(dv.Count)
+        txtSaldo.Text = Format(saldo, "c")
+    End Sub
+
+    ''' <summary>
+    ''' Writes the account back through Conta's adapters: Contas, Utilizadores, Tipos, then
+    ''' Movimentos, which refer to the users and categories.
+    ''' </summary>
+    Private Sub ContasSalvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContasSalvar.Click
+        gConta.DAContas.Update(gConta.DS.Contas)
+        gConta.DAUtilizadores.Update(gConta.DS.Utilizadores)
+        gConta.DACategorias.Update(gConta.DS.Tipos)
+        gConta.DAMovimentos.Update(gConta.DS.Movimentos)
+        filtroMovimentos = ""
+        MudarMovimentosAlterados(False)
+    End Sub
+
+    Public Sub CriaMenuCategorias(ByVal tiposTemp As DSMovimentos.TiposDataTable)
+        ' Apaga todos os itens de menu
+        menuCategorias.MenuItems.Clear()
+        tiposTemp.AcceptChanges()
+        ' Each row adds an item a level (nivel0, nivel1, nivel2) under the item of the level
+        ' above; rows that share a name share the item, and empty levels add none.
+        For i As Short = 0 To tiposTemp.Count - 1
+            Dim pai As Menu = menuCategorias
+            For Each nivel As String In New String() {tiposTemp(i).nivel0, tiposTemp(i).nivel1, tiposTemp(i).nivel2}
+                If nivel = "" Then Exit For
+                Dim item As MenuItem = Nothing
+                For Each existente As MenuItem In pai.MenuItems
+                    If existente.Text = nivel Then item = existente
+                Next
+                If item Is Nothing Then item = pai.MenuItems.Add(nivel, AddressOf menuCategorias_Click)
+                pai = item
+            Next
+        Next
+        ' Cria um item para limpar
+        menuCategorias.MenuItems.Add(CStr(CAT_LIMPAR), AddressOf menuCategorias_Click)
+    End Sub
+
+    Private Sub ContasAbrir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContasAbrir.Click
+        frmConta.ShowDialog()
+    End Sub
+
+    Private Sub ContasNova_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContasNova.Click
+        Dim dlg As New frmCriarContas()
+        dlg.ShowDialog()
+    End Sub
+
+    Private Sub ContasFechar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContasFechar.Click
+        gConta.Fechar()
+        frmEstadoFechado()
+    End Sub
+
+    Private Sub ContasSair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContasSair.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>Main runs Application.Run() with no form, so closing this window ends the program.</summary>
+    Private Sub frmMovimentos_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+        Application.Exit()
+    End Sub
+
+    Private Sub opcoesAvancadas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles opcoesAvancadas.Click
+        Dim dlg As New frmOpcoesAvancadas()
+        dlg.ShowDialog()
+    End Sub
+
+    Private Sub tbPrincipal_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbPrincipal.ButtonClick
+        If e.Button Is tbContasNova Then ContasNova.PerformClick()
+        If e.Button Is tbContasAbrir Then ContasAbrir.PerformClick()
+        If e.Button Is tbContasSalvar Then ContasSalvar.PerformClick()
+    End Sub
+
+    ''' <summary>The left-hand buttons each show their panel and stay pressed while it shows.</summary>
+    Private Sub tbOpcoes_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbOpcoes.ButtonClick
+        Dim paineis() As Panel = {pnDadosGerais, pnMovimentos, pnCategorias, pnUtilizadores}
+        Dim botoes() As ToolBarButton = {tbGeral, tbMovimentos, tbCategorias, tbUtilizadores}
+        For i As Integer = 0 To botoes.Length - 1
+            botoes(i).Pushed = botoes(i) Is e.Button
+            paineis(i).Visible = botoes(i) Is e.Button
+        Next
+    End Sub
+
 End Class

@@ -365,15 +365,15 @@ Friend Module variaveis
     Public Function AbreChave(ByVal c As RegistryHive, ByVal chave As String, ByVal valor As String) As String
         Dim Temp As RegistryKey
 
-        ' An empty machine name opens the local hive. A missing subkey returns an empty string.
-        Temp = RegistryKey.OpenRemoteBaseKey(c, String.Empty).OpenSubKey(chave)
+        ' The local hive is opened. A missing subkey returns an empty string.
+        Temp = RegistryKey.OpenBaseKey(c, RegistryView.Default).OpenSubKey(chave)
         If Temp Is Nothing Then Return String.Empty
         Return Temp.GetValue(valor)
     End Function
     Public Sub GravaChave(ByVal c As RegistryHive, ByVal chave As String, ByVal nome As String, ByVal valor As String)
         Dim Temp As RegistryKey
 
-        Temp = RegistryKey.OpenRemoteBaseKey(c, String.Empty).CreateSubKey(chave)
+        Temp = RegistryKey.OpenBaseKey(c, RegistryView.Default).CreateSubKey(chave)
         Temp.SetValue(nome, valor)
     End Sub
 
