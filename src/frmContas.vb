@@ -61,6 +61,8 @@ Public Class frmContas
         dv.AllowEdit = False
         dv.AllowNew = False
         OleDbContas.Fill(dt)
+        ' Mono's DataGrid counts its rows again only for a new source, so the old one goes first.
+        dgContas.DataSource = Nothing
         dgContas.DataSource = dv
 
         ' Posiciona o cursor no primeiro registo da grelha.

@@ -796,34 +796,34 @@ Partial Class frmMovimentos
         '
         'lblDescricao
         '
-        Me.lblDescricao.Location = New System.Drawing.Point(8, 40)
+        Me.lblDescricao.Location = New System.Drawing.Point(8, 16)
         Me.lblDescricao.Name = "lblDescricao"
         Me.lblDescricao.Size = New System.Drawing.Size(100, 20)
         Me.lblDescricao.Text = "Description"
         '
         'txtDescricao
         '
-        Me.txtDescricao.Location = New System.Drawing.Point(112, 40)
+        Me.txtDescricao.Location = New System.Drawing.Point(112, 16)
         Me.txtDescricao.Name = "txtDescricao"
         Me.txtDescricao.Size = New System.Drawing.Size(300, 20)
         '
         'lblNib
         '
-        Me.lblNib.Location = New System.Drawing.Point(8, 72)
+        Me.lblNib.Location = New System.Drawing.Point(8, 48)
         Me.lblNib.Name = "lblNib"
         Me.lblNib.Size = New System.Drawing.Size(100, 20)
         Me.lblNib.Text = "Account number"
         '
         'txtNib
         '
-        Me.txtNib.Location = New System.Drawing.Point(112, 72)
+        Me.txtNib.Location = New System.Drawing.Point(112, 48)
         Me.txtNib.Name = "txtNib"
         Me.txtNib.Size = New System.Drawing.Size(300, 20)
         '
         'btDgModificar
         '
         Me.btDgModificar.Text = "Modify"
-        Me.btDgModificar.Location = New System.Drawing.Point(112, 112)
+        Me.btDgModificar.Location = New System.Drawing.Point(112, 120)
         Me.btDgModificar.Name = "btDgModificar"
         Me.btDgModificar.Size = New System.Drawing.Size(96, 23)
         '
@@ -831,7 +831,7 @@ Partial Class frmMovimentos
         '
         Me.btDgAceitar.Text = "OK"
         Me.btDgAceitar.Enabled = False
-        Me.btDgAceitar.Location = New System.Drawing.Point(216, 112)
+        Me.btDgAceitar.Location = New System.Drawing.Point(216, 120)
         Me.btDgAceitar.Name = "btDgAceitar"
         Me.btDgAceitar.Size = New System.Drawing.Size(96, 23)
         '
@@ -839,15 +839,22 @@ Partial Class frmMovimentos
         '
         Me.btDgCancelar.Text = "Cancel"
         Me.btDgCancelar.Enabled = False
-        Me.btDgCancelar.Location = New System.Drawing.Point(320, 112)
+        Me.btDgCancelar.Location = New System.Drawing.Point(320, 120)
         Me.btDgCancelar.Name = "btDgCancelar"
         Me.btDgCancelar.Size = New System.Drawing.Size(96, 23)
         '
         'pnDadosGerais
         '
-        Me.pnDadosGerais.Controls.AddRange(New System.Windows.Forms.Control() {Me.btDgCancelar, Me.btDgAceitar, Me.btDgModificar, Me.txtNib, Me.lblNib, Me.txtDescricao, Me.lblDescricao, Me.lblInformacaoDG})
-        Me.pnDadosGerais.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnDadosGerais.Controls.AddRange(New System.Windows.Forms.Control() {Me.txtNib, Me.lblNib, Me.txtDescricao, Me.lblDescricao})
+        Me.pnDadosGerais.Location = New System.Drawing.Point(0, 24)
         Me.pnDadosGerais.Name = "pnDadosGerais"
+        Me.pnDadosGerais.Size = New System.Drawing.Size(420, 80)
+        '
+        'pnOpcoesDir
+        '
+        Me.pnOpcoesDir.Controls.AddRange(New System.Windows.Forms.Control() {Me.btDgCancelar, Me.btDgAceitar, Me.btDgModificar, Me.pnDadosGerais, Me.lblInformacaoDG})
+        Me.pnOpcoesDir.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnOpcoesDir.Name = "pnOpcoesDir"
         '
         'grdMovimentos
         '
@@ -988,15 +995,9 @@ Partial Class frmMovimentos
         'pnOpcoesEsq
         '
         Me.pnOpcoesEsq.Controls.AddRange(New System.Windows.Forms.Control() {Me.btMore, Me.txtSaldo, Me.lblSaldo, Me.txtMovimentos, Me.lblMovimentos})
-        Me.pnOpcoesEsq.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnOpcoesEsq.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.pnOpcoesEsq.Name = "pnOpcoesEsq"
-        '
-        'pnOpcoesDir
-        '
-        Me.pnOpcoesDir.Controls.Add(Me.pnOpcoesEsq)
-        Me.pnOpcoesDir.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.pnOpcoesDir.Name = "pnOpcoesDir"
-        Me.pnOpcoesDir.Size = New System.Drawing.Size(685, 34)
+        Me.pnOpcoesEsq.Size = New System.Drawing.Size(685, 34)
         '
         'chkDatas
         '
@@ -1098,7 +1099,7 @@ Partial Class frmMovimentos
         '
         'pnMovimentos
         '
-        Me.pnMovimentos.Controls.AddRange(New System.Windows.Forms.Control() {Me.grdMovimentos, Me.lblInformacao, Me.pnMore, Me.pnOpcoesDir})
+        Me.pnMovimentos.Controls.AddRange(New System.Windows.Forms.Control() {Me.grdMovimentos, Me.lblInformacao, Me.pnMore, Me.pnOpcoesEsq})
         Me.pnMovimentos.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnMovimentos.Name = "pnMovimentos"
         '
@@ -1162,10 +1163,10 @@ Partial Class frmMovimentos
         '
         'pnCategorias
         '
+        Me.pnCategorias.Size = New System.Drawing.Size(685, 443)
         Me.pnCategorias.Controls.AddRange(New System.Windows.Forms.Control() {Me.tvCategorias, Me.Splitter2, Me.lblInformacaoCat, Me.btCatCancelar, Me.btCatAceitar, Me.btCatModificar})
         Me.pnCategorias.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnCategorias.Name = "pnCategorias"
-        Me.pnCategorias.Size = New System.Drawing.Size(685, 443)
         '
         'lblInformacaoUt
         '
@@ -1225,14 +1226,15 @@ Partial Class frmMovimentos
         '
         'pnUtilizadores
         '
+        Me.pnUtilizadores.Size = New System.Drawing.Size(685, 443)
         Me.pnUtilizadores.Controls.AddRange(New System.Windows.Forms.Control() {Me.tvUtilizadores, Me.Splitter3, Me.lblInformacaoUt, Me.btUtCancelar, Me.btUtAceitar, Me.btUtModificar})
         Me.pnUtilizadores.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnUtilizadores.Name = "pnUtilizadores"
-        Me.pnUtilizadores.Size = New System.Drawing.Size(685, 443)
         '
         'pnOpcoes2
         '
-        Me.pnOpcoes2.Controls.AddRange(New System.Windows.Forms.Control() {Me.pnMovimentos, Me.pnDadosGerais, Me.pnCategorias, Me.pnUtilizadores})
+        Me.pnOpcoes2.Size = New System.Drawing.Size(685, 443)
+        Me.pnOpcoes2.Controls.AddRange(New System.Windows.Forms.Control() {Me.pnMovimentos, Me.pnOpcoesDir, Me.pnCategorias, Me.pnUtilizadores})
         Me.pnOpcoes2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnOpcoes2.Name = "pnOpcoes2"
         '

@@ -179,6 +179,9 @@ Partial Friend Class frmMovimentos
         chkUtilizadores.Checked = False
         grdMovimentos.DataSource = gConta.DVMovimentos
         Filtra(gConta.DVMovimentos)
+        MudaDadosGerais(False)
+        MudaCategorias(False)
+        MudaUtilizadores(False)
         EstadoConta(True)
         tbOpcoes_ButtonClick(tbOpcoes, New ToolBarButtonClickEventArgs(tbMovimentos))
     End Sub
@@ -254,13 +257,21 @@ Partial Friend Class frmMovimentos
         menuCategorias.MenuItems.Add(CStr(CAT_LIMPAR), AddressOf menuCategorias_Click)
     End Sub
 
+    ''' <summary>Carrega adds to what DS holds, so the open account is closed first.</summary>
     Private Sub ContasAbrir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContasAbrir.Click
+        If gConta.aberta Then ContasFechar_Click(sender, e)
         frmConta.ShowDialog()
     End Sub
 
     Private Sub ContasNova_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContasNova.Click
+        If gConta.aberta Then ContasFechar_Click(sender, e)
         Dim dlg As New frmCriarContas()
         dlg.ShowDialog()
+        ' CriaConta closes the accounts list, and Close disposes a list that was not open.
+        If frmConta.IsDisposed Then
+            frmConta = New frmContas
+            frmConta.PreencheGrid()
+        End If
     End Sub
 
     Private Sub ContasFechar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContasFechar.Click
@@ -290,7 +301,7 @@ Partial Friend Class frmMovimentos
 
     ''' <summary>The left-hand buttons each show their panel and stay pressed while it shows.</summary>
     Private Sub tbOpcoes_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbOpcoes.ButtonClick
-        Dim paineis() As Panel = {pnDadosGerais, pnMovimentos, pnCategorias, pnUtilizadores}
+        Dim paineis() As Panel = {pnOpcoesDir, pnMovimentos, pnCategorias, pnUtilizadores}
         Dim botoes() As ToolBarButton = {tbGeral, tbMovimentos, tbCategorias, tbUtilizadores}
         For i As Integer = 0 To botoes.Length - 1
             botoes(i).Pushed = botoes(i) Is e.Button

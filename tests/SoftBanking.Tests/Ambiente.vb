@@ -5,7 +5,9 @@
 Module Ambiente
     Public ficheiroBD As String
     Private respostas As New Collections.Generic.Queue(Of Action(Of Form))
-    Private WithEvents relogio As New Timer With {.Interval = 50}
+    Private soMsgBox As New Collections.Generic.Queue(Of Boolean)
+    Private relogio As Timer
+    Private vista As Form
     ''' <summary>The text of each MsgBox answered, in order.</summary>
     Public mensagens As New Collections.Generic.List(Of String)
 
@@ -27,6 +29,7 @@ Module Ambiente
     Public Sub IniciaPrograma()
         NovaBaseDados()
         respostas.Clear()
+        soMsgBox.Clear()
         mensagens.Clear()
         variaveis.VerificaRegisto()
         variaveis.gConta = New Conta
@@ -54,14 +57,18 @@ Module Ambiente
     End Function
 
     ''' <summary>The next modal window that opens gets this answer, from a timer in its loop.</summary>
-    Public Sub Responde(ByVal acao As Action(Of Form))
+    Public Sub Responde(ByVal acao As Action(Of Form), Optional ByVal mensagem As Boolean = False)
         respostas.Enqueue(acao)
-        relogio.Start()
+        soMsgBox.Enqueue(mensagem)
+        If relogio Is Nothing OrElse Not relogio.Enabled Then NovoRelogio()
     End Sub
 
-    ''' <summary>Answers the next MsgBox with the button of this text, keeping its message.</summary>
+    ''' <summary>
+    ''' Answers the next MsgBox with the button of this text, keeping its message; dropped when the
+    ''' next window to answer is no MsgBox.
+    ''' </summary>
     Public Sub RespondeMsgBox(ByVal botao As String)
-        Responde(Sub(f) Clica(f, botao))
+        Responde(Sub(f) Clica(f, botao), True)
     End Sub
 
     ''' <summary>Clicks the button of this text (without its "&amp;") among the window's controls.</summary>
@@ -75,16 +82,40 @@ Module Ambiente
         Next
     End Sub
 
-    Private Sub relogio_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles relogio.Tick
-        For Each f As Form In Application.OpenForms
-            If f.Modal AndAlso f.Visible AndAlso respostas.Count > 0 Then
-                relogio.Stop()
-                Dim campo As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                If campo IsNot Nothing Then mensagens.Add(CStr(campo.GetValue(f)))
-                respostas.Dequeue()(f)
-                If respostas.Count > 0 Then relogio.Start()
-                Exit Sub
-            End If
-        Next
+    ''' <summary>
+    ''' Answers the newest modal window that is not already closing (a MsgBox is the active window
+    ''' and stands outside OpenForms). The answer runs from the window's message queue, as a click
+    ''' would, and the rest of the answers go on in a new timer.
+    ''' </summary>
+    Private Sub relogio_Tick(ByVal sender As Object, ByVal e As EventArgs)
+        Dim janela As Form = Form.ActiveForm
+        If janela Is Nothing OrElse Not janela.GetType().Name.Equals("MessageBoxForm") Then
+            janela = Nothing
+            For Each f As Form In Application.OpenForms
+                If f.Modal AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None Then janela = f
+            Next
+        End If
+        ' A window is answered at the tick after the one that first sees it, once its Load has run.
+        If janela Is Nothing OrElse janela IsNot vista OrElse respostas.Count = 0 Then
+            vista = janela
+            Exit Sub
+        End If
+        vista = Nothing
+        Dim campo As Reflection.FieldInfo = janela.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If soMsgBox.Dequeue() And campo Is Nothing Then
+            respostas.Dequeue()
+            Exit Sub
+        End If
+        CType(sender, Timer).Stop()
+        If campo IsNot Nothing Then mensagens.Add(CStr(campo.GetValue(janela)))
+        Dim acao As Action(Of Form) = respostas.Dequeue()
+        If respostas.Count > 0 Then NovoRelogio()
+        janela.BeginInvoke(acao, janela)
+    End Sub
+
+    Private Sub NovoRelogio()
+        relogio = New Timer With {.Interval = 50}
+        AddHandler relogio.Tick, AddressOf relogio_Tick
+        relogio.Start()
     End Sub
 End Module

@@ -1,0 +1,171 @@
+''' <summary>
+''' Start, and accounts kept in the database: create, open, password, delete, save, close, reopen,
+''' and the maximized option kept in the registry.
+''' </summary>
+<TestFixture()> Public Class TestesContas
+
+    <SetUp()> Public Sub Prepara()
+        IniciaPrograma()
+    End Sub
+
+    ''' <summary>Creates an account from the menu, which leaves it open.</summary>
+    Private Sub CriaConta(ByVal descricao As String, ByVal saldo As String, Optional ByVal recusada As Boolean = False)
+        Responde(Sub(f)
+                     CType(f, frmCriarContas).txtDescricao.Text = descricao
+                     CType(f, frmCriarContas).txtReceita.Text = saldo
+                     Clica(f, "OK")
+                 End Sub)
+        If recusada Then
+            ' Leaving the empty box and the OK button may each say so; then Cancel.
+            RespondeMsgBox("OK")
+            RespondeMsgBox("OK")
+            Responde(Sub(f) Clica(f, "Cancel"))
+        End If
+        frm2.ContasNova.PerformClick()
+    End Sub
+
+    ''' <summary>Opens the accounts list from the menu; each answer acts on it or on what it opens.</summary>
+    Private Sub AbreLista(ByVal ParamArray acoes() As Action(Of Form))
+        For Each acao As Action(Of Form) In acoes
+            Responde(acao)
+        Next
+        frm2.ContasAbrir.PerformClick()
+    End Sub
+
+    <Test()> Public Sub ArrancaComAbertura_JanelaPrincipalEListaDeContas()
+        ' Main reads the database beside the program, which under the test runner is its folder.
+        Dim ficheiro As String = IO.Path.Combine(Application.StartupPath, variaveis.nomeBD)
+        IO.File.Copy(ficheiroBD, ficheiro, True)
+        Dim lista As Form = Nothing
+        Dim principalVisivel As Boolean
+        Try
+            Responde(Sub(f)
+                         lista = f
+                         principalVisivel = frm2.Visible
+                         f.Close()
+                         Dim fecho As New Timer With {.Interval = 100}
+                         AddHandler fecho.Tick, Sub()
+                                                    fecho.Stop()
+                                                    frm2.Close()
+                                                End Sub
+                         fecho.Start()
+                     End Sub)
+            variaveis.Main()
+        Finally
+            IO.File.Delete(ficheiro)
+        End Try
+        Assert.IsInstanceOf(Of frmContas)(lista)
+        Assert.IsTrue(principalVisivel)
+        Assert.IsNull(variaveis.frm, "the splash is closed")
+        Assert.IsFalse(frm2.ContasSalvar.Enabled, "no account is open yet")
+    End Sub
+
+    <Test()> Public Sub CriaContaComSaldoInicialEModelos_DescricaoVaziaRecusada()
+        CriaConta("", "10", True)
+        Assert.Contains(recursos.GetString("frmCriarConta.ContaReq"), mensagens)
+        Assert.AreEqual(0L, Consulta("select count(*) from Contas"))
+
+        CriaConta("Casa", "250")
+        Dim conta As Object = Consulta("select ID from Contas where descrição = 'Casa'")
+        Assert.AreEqual(250D, CDec(Consulta("select credito from Movimentos where descrição = 'Initial Balance' and conta = " & conta)))
+        Assert.AreEqual(6L, Consulta("select count(*) from Tipos where conta = " & conta))
+        Assert.AreEqual("owner", Consulta("select login from Utilizadores where conta = " & conta))
+        Assert.IsTrue(gConta.aberta)
+        Assert.AreEqual(Format(250D, "c"), frm2.txtSaldo.Text)
+        Assert.AreEqual(strCaption & " - Casa", frm2.Text)
+    End Sub
+
+    <Test()> Public Sub ContaComPasswordPedeAERecusaAErrada()
+        CriaConta("Casa", "0")
+        frm2.ContasFechar.PerformClick()
+        Dim conta As Object = Consulta("select ID from Contas")
+        Consulta("update Contas set [password] = 'segredo' where ID = " & conta)
+        frmConta.PreencheGrid()
+
+        Dim pede As Action(Of String) = Sub(pass)
+                                            Responde(Sub(f) Clica(f, "Open"))
+                                            Responde(Sub(f)
+                                                         CType(f, frmPasswordAsk).txtPass.Text = pass
+                                                         Clica(f, "OK")
+                                                     End Sub)
+                                        End Sub
+        pede("errada")
+        RespondeMsgBox("OK")
+        pede("segredo")
+        frm2.ContasAbrir.PerformClick()
+        Assert.AreEqual(New String() {recursos.GetString("frmContas.PassErrada")}, mensagens.ToArray())
+        Assert.IsTrue(gConta.aberta)
+        Assert.AreEqual("segredo", gConta.password)
+    End Sub
+
+    <Test()> Public Sub ApagaContaComMovimentosCategoriasEUtilizadores()
+        CriaConta("Velha", "5")
+        CriaConta("Nova", "7")
+        frm2.ContasFechar.PerformClick()
+        Dim velha As Object = Consulta("select ID from Contas where descrição = 'Velha'")
+        AbreLista(Sub(f) Clica(f, "Delete"), Sub(f) Clica(f, "Yes"), Sub(f) Clica(f, "OK"), Sub(f) f.Close())
+        For Each tabela As String In {"Movimentos", "Tipos", "Utilizadores"}
+            Assert.AreEqual(0L, Consulta("select count(*) from " & tabela & " where conta = " & velha), tabela)
+        Next
+        Assert.AreEqual("Nova", Consulta("select group_concat(descrição) from Contas"))
+        Assert.AreEqual(6L, Consulta("select count(*) from Tipos where conta = -1"), "the templates stay")
+    End Sub
+
+    <Test()> Public Sub GuardaFechaEReabreAConta()
+        CriaConta("Casa", "100")
+        Dim linha As DSMovimentos.MovimentosRow = gConta.DS.Movimentos(0)
+        linha.descrição = "Saldo inicial"
+        linha.credito = 120D
+        frmMov.Inserir()
+        Dim nova As DSMovimentos.MovimentosRow = gConta.DS.Movimentos.NewMovimentosRow()
+        nova.conta = gConta.codigo
+        nova.data = #3/1/2025#
+        nova.descrição = "Renda"
+        nova.debito = 40D
+        nova.credito = 0D
+        gConta.DS.Movimentos.AddMovimentosRow(nova)
+        MudarMovimentosAlterados(True)
+        Assert.IsTrue(frm2.Text.EndsWith("*"))
+
+        frm2.ContasSalvar.PerformClick()
+        Assert.IsFalse(frm2.Text.EndsWith("*"))
+        frm2.ContasFechar.PerformClick()
+        Assert.IsFalse(gConta.aberta)
+        Assert.AreEqual(0, gConta.DS.Movimentos.Count)
+        Assert.IsFalse(frm2.ContasSalvar.Enabled)
+
+        AbreLista(Sub(f) Clica(f, "Open"))
+        Assert.IsTrue(gConta.aberta)
+        Assert.AreEqual(120D, CDec(Consulta("select credito from Movimentos where descrição = 'Saldo inicial'")))
+        Assert.AreEqual(New String() {"Renda", "Saldo inicial"}, (From v As DataRowView In gConta.DVMovimentos Select CStr(v("descrição"))).ToArray())
+        Assert.AreEqual(Format(80D, "c"), frm2.txtSaldo.Text)
+
+        ' The new movement's ID in memory is the one in the file, so a second change reaches it.
+        gConta.DVMovimentos(0).Row("descrição") = "Renda de Março"
+        frm2.ContasSalvar.PerformClick()
+        Assert.AreEqual(1L, Consulta("select count(*) from Movimentos where descrição = 'Renda de Março'"))
+    End Sub
+
+    <Test()> Public Sub OpcaoMaximizadaFicaNoRegistoParaOArranque()
+        Try
+            Responde(Sub(f)
+                         CType(f, frmOpcoesAvancadas).chkMaximizada.Checked = True
+                         Clica(f, "OK")
+                     End Sub)
+            frm2.opcoesAvancadas.PerformClick()
+            ' A new start reads it before the main window shows.
+            frm2 = New frmMovimentos
+            AplicaOpcoes()
+            Assert.AreEqual(FormWindowState.Maximized, frm2.WindowState)
+            Responde(Sub(f)
+                         Assert.IsTrue(CType(f, frmOpcoesAvancadas).chkMaximizada.Checked)
+                         CType(f, frmOpcoesAvancadas).chkMaximizada.Checked = False
+                         Clica(f, "OK")
+                     End Sub)
+            frm2.opcoesAvancadas.PerformClick()
+            Assert.AreEqual(FormWindowState.Normal, frm2.WindowState)
+        Finally
+            GravaChave(Microsoft.Win32.RegistryHive.CurrentUser, "Software\JalroRex\SoftBanking\Preferences", "Maximize", "0")
+        End Try
+    End Sub
+End Class
