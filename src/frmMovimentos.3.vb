@@ -135,7 +135,7 @@ Partial Friend Class frmMovimentos
         Return valido
     End Function
 
-    Private Sub tvUtilizadores_AfterLabelEdit(ByVal sender As System.Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs)
+    Private Sub tvUtilizadores_AfterLabelEdit(ByVal sender As System.Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles tvUtilizadores.AfterLabelEdit
         ' A cancelled edit gives a Label of Nothing, which VB compares equal to "". An existing
         ' node keeps its old name, but a new node that is still empty is removed.
         If (e.Node.Text <> "") And (e.Label = "") Then
@@ -205,6 +205,7 @@ Partial Friend Class frmMovimentos
         ' The order matters. The DataSet is updated first, then the tree is rebuilt from it, then
         ' the filter string is re-read and applied, and only then is the account saved.
         CategoriasAlteraDSTipos()
+        CategoriasAlteraMovimentos()
 
         CategoriasRefresh()
         filtroCategorias = frmCategoria.Devolve()
@@ -369,7 +370,9 @@ Partial Friend Class frmMovimentos
         End If
     End Sub
 #End Region
-    Private Sub chkDatas_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkDatas.CheckStateChanged
+    ' The filter boxes answer CheckedChanged: Mono raises CheckStateChanged on a click only, not when
+    ' code sets Checked (as frmMovimento does before an insert).
+    Private Sub chkDatas_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkDatas.CheckedChanged
         If chkDatas.CheckState = CheckState.Checked Then
             ' RowFilter date literals between # signs are read in month-day-year order, whatever
             ' the UI culture.
@@ -397,7 +400,7 @@ Partial Friend Class frmMovimentos
         End If
     End Sub
 
-    Private Sub chkUtilizadores_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkUtilizadores.CheckStateChanged
+    Private Sub chkUtilizadores_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkUtilizadores.CheckedChanged
         If chkUtilizadores.CheckState = CheckState.Checked Then
             ' The string is only re-read when the box is ticked. Unticking keeps the last value.
             filtroUtilizadores = frmUtilizador.Devolve()

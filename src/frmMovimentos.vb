@@ -178,6 +178,8 @@ Partial Friend Class frmMovimentos
         chkCategorias.Checked = False
         chkUtilizadores.Checked = False
         grdMovimentos.DataSource = gConta.DVMovimentos
+        RemoveHandler gConta.DVMovimentos.ListChanged, AddressOf DVMovimentos_ListChanged
+        AddHandler gConta.DVMovimentos.ListChanged, AddressOf DVMovimentos_ListChanged
         Filtra(gConta.DVMovimentos)
         MudaDadosGerais(False)
         MudaCategorias(False)
@@ -227,6 +229,8 @@ Partial Friend Class frmMovimentos
     ''' Movimentos, which refer to the users and categories.
     ''' </summary>
     Private Sub ContasSalvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContasSalvar.Click
+        ' A value put in through the grid waits in the row's edit until the edit ends.
+        Me.BindingContext(gConta.DVMovimentos).EndCurrentEdit()
         gConta.DAContas.Update(gConta.DS.Contas)
         gConta.DAUtilizadores.Update(gConta.DS.Utilizadores)
         gConta.DACategorias.Update(gConta.DS.Tipos)
@@ -260,6 +264,7 @@ Partial Friend Class frmMovimentos
     ''' <summary>Carrega adds to what DS holds, so the open account is closed first.</summary>
     Private Sub ContasAbrir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContasAbrir.Click
         If gConta.aberta Then ContasFechar_Click(sender, e)
+        frmConta.PreencheGrid()
         frmConta.ShowDialog()
     End Sub
 
@@ -297,7 +302,125 @@ Partial Friend Class frmMovimentos
         If e.Button Is tbContasNova Then ContasNova.PerformClick()
         If e.Button Is tbContasAbrir Then ContasAbrir.PerformClick()
         If e.Button Is tbContasSalvar Then ContasSalvar.PerformClick()
+        If e.Button Is tbMovInserir Then gridInserirMov.PerformClick()
+        If e.Button Is tbMovEditar Then gridEditarMov.PerformClick()
+        If e.Button Is tbMovRemover Then gridApagarMov.PerformClick()
+        If e.Button Is tbImportarMovimentos Then
+            Dim dlg As New frmImportarMovimentos()
+            dlg.ShowDialog()
+        End If
+        If e.Button Is tbCategoriasInserir Then CatInserir()
+        If e.Button Is tbCategoriasEditar Then CatEditar()
+        If e.Button Is tbCategoriasRemover Then CatRemover()
+        If e.Button Is tbUtilizadoresInserir Then UtilInserir()
+        If e.Button Is tbUtilizadoresEditar Then UtilEditar()
+        If e.Button Is tbUtilizadoresRemover Then UtilRemover()
     End Sub
+
+    ''' <summary>
+    ''' When a new date moves the grid's current movement, the current row follows it, as frmMovimento
+    ''' expects; Mono's currency manager stays at the old index.
+    ''' </summary>
+    Private Sub DVMovimentos_ListChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs)
+        If e.ListChangedType = System.ComponentModel.ListChangedType.ItemMoved AndAlso e.OldIndex = grdMovimentos.CurrentRowIndex Then
+            grdMovimentos.CurrentRowIndex = e.NewIndex
+        End If
+    End Sub
+
+    Private Sub gridInserirMov_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles gridInserirMov.Click
+        frmMov.Inserir()
+        frmMov.ShowDialog()
+    End Sub
+
+    ''' <summary>Edit works on the grid's current movement, so an empty grid has none to edit.</summary>
+    Private Sub gridEditarMov_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles gridEditarMov.Click
+        If grdMovimentos.CurrentRowIndex < 0 Or gConta.DVMovimentos.Count = 0 Then Exit Sub
+        frmMov.Editar()
+        frmMov.ShowDialog()
+    End Sub
+
+    ''' <summary>The view refuses deletes, so the grid's current movement is deleted through its row.</summary>
+    Private Sub gridApagarMov_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles gridApagarMov.Click
+        If grdMovimentos.CurrentRowIndex < 0 Or gConta.DVMovimentos.Count = 0 Then Exit Sub
+        gConta.DVMovimentos(grdMovimentos.CurrentRowIndex).Row.Delete()
+        CalculaSaldo()
+        MudarMovimentosAlterados(True)
+    End Sub
+
+    Private Sub grdMovimentos_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles grdMovimentos.KeyDown
+        Select Case e.KeyCode
+            Case Keys.Insert
+                gridInserirMov.PerformClick()
+            Case Keys.Delete
+                gridApagarMov.PerformClick()
+            Case Keys.Enter
+                gridEditarMov.PerformClick()
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' A right click on a category or user cell makes it the current cell and opens that column's
+    ''' menu; anywhere else the grid's own menu opens.
+    ''' </summary>
+    Private Sub grdMovimentos_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles grdMovimentos.MouseDown
+        If e.Button <> MouseButtons.Right Then Exit Sub
+        Dim alvo As DataGrid.HitTestInfo = grdMovimentos.HitTest(e.X, e.Y)
+        grdMovimentos.ContextMenu = menuGrid
+        If alvo.Type <> DataGrid.HitTestType.Cell Then Exit Sub
+        grdMovimentos.CurrentCell = New DataGridCell(alvo.Row, alvo.Column)
+        If alvo.Column = GRID.CATEGORIA Then grdMovimentos.ContextMenu = menuCategorias
+        If alvo.Column = GRID.UTILIZADOR Then grdMovimentos.ContextMenu = menuUtilizadores
+    End Sub
+
+    ''' <summary>Twin of menuUtilizadores_Popup: ticks the items of the current movement's category.</summary>
+    Private Sub menuCategorias_Popup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuCategorias.Popup
+        Dim categoria As Object = grdMovimentos.Item(grdMovimentos.CurrentRowIndex, GRID.CATEGORIA)
+        Dim niveis() As String = Split(IIf(IsDBNull(categoria), "", categoria), " | ")
+        Dim itens As Menu.MenuItemCollection = menuCategorias.MenuItems
+        For Each item As MenuItem In itens
+            MarcaCategoria(item, False)
+        Next
+        For Each nivel As String In niveis
+            Dim achado As MenuItem = Nothing
+            For Each item As MenuItem In itens
+                If nivel <> "" And item.Text = nivel Then achado = item
+            Next
+            If achado Is Nothing Then Exit For
+            achado.Checked = True
+            itens = achado.MenuItems
+        Next
+    End Sub
+
+    Private Sub MarcaCategoria(ByVal item As MenuItem, ByVal estado As Boolean)
+        item.Checked = estado
+        For Each filho As MenuItem In item.MenuItems
+            MarcaCategoria(filho, estado)
+        Next
+    End Sub
+
+    Private Sub chkCategorias_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCategorias.CheckedChanged
+        If chkCategorias.CheckState = CheckState.Checked Then
+            ' The string is only re-read when the box is ticked. Unticking keeps the last value.
+            filtroCategorias = frmCategoria.Devolve()
+        End If
+        Filtra(gConta.DVMovimentos)
+    End Sub
+
+    ''' <summary>A new date refilters while the dates box is ticked.</summary>
+    Private Sub dtInicio_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtInicio.ValueChanged, dtFim.ValueChanged
+        If chkDatas.Checked Then chkDatas_CheckStateChanged(sender, e)
+    End Sub
+
+    Private Sub opcoesAlterarPass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles opcoesAlterarPass.Click
+        Dim dlg As New frmPassword()
+        dlg.ShowDialog()
+    End Sub
+
+    Private Sub ContasExportarDados_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContasExportarDados.Click
+        Dim dlg As New frmExportar()
+        dlg.ShowDialog()
+    End Sub
+
 
     ''' <summary>The left-hand buttons each show their panel and stay pressed while it shows.</summary>
     Private Sub tbOpcoes_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbOpcoes.ButtonClick

@@ -82,8 +82,45 @@ Module Ambiente
         Next
     End Sub
 
+    ''' <summary>Calls a protected member, as the control itself would (OnButtonClick, OnPopup).</summary>
+    Public Sub Dispara(ByVal alvo As Object, ByVal metodo As String, ByVal ParamArray argumentos() As Object)
+        alvo.GetType().GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(alvo, argumentos)
+    End Sub
+
+    ''' <summary>Types a node's new name in the tree's edit box and ends the edit, as a user does.</summary>
+    Public Sub Edita(ByVal no As TreeNode, ByVal texto As String)
+        If Not no.IsEditing Then no.BeginEdit()
+        Dim caixa As TextBox = GetType(TreeView).GetField("edit_text_box", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(no.TreeView)
+        caixa.Text = texto
+        no.EndEdit(False)
+    End Sub
+
+    ''' <summary>Creates an account from the menu, which leaves it open.</summary>
+    Public Sub CriaConta(ByVal descricao As String, ByVal saldo As String, Optional ByVal recusada As Boolean = False)
+        Responde(Sub(f)
+                     CType(f, frmCriarContas).txtDescricao.Text = descricao
+                     CType(f, frmCriarContas).txtReceita.Text = saldo
+                     Clica(f, "OK")
+                 End Sub)
+        If recusada Then
+            ' Leaving the empty box and the OK button may each say so; then Cancel.
+            RespondeMsgBox("OK")
+            RespondeMsgBox("OK")
+            Responde(Sub(f) Clica(f, "Cancel"))
+        End If
+        frm2.ContasNova.PerformClick()
+    End Sub
+
+    ''' <summary>Opens the accounts list from the menu; each answer acts on it or on what it opens.</summary>
+    Public Sub AbreLista(ByVal ParamArray acoes() As Action(Of Form))
+        For Each acao As Action(Of Form) In acoes
+            Responde(acao)
+        Next
+        frm2.ContasAbrir.PerformClick()
+    End Sub
+
     ''' <summary>
-    ''' Answers the newest modal window that is not already closing (a MsgBox is the active window
+    ''' Answers the newest modal window (a MsgBox is the active window
     ''' and stands outside OpenForms). The answer runs from the window's message queue, as a click
     ''' would, and the rest of the answers go on in a new timer.
     ''' </summary>
@@ -92,7 +129,7 @@ Module Ambiente
         If janela Is Nothing OrElse Not janela.GetType().Name.Equals("MessageBoxForm") Then
             janela = Nothing
             For Each f As Form In Application.OpenForms
-                If f.Modal AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None Then janela = f
+                If f.Modal AndAlso f.Visible Then janela = f
             Next
         End If
         ' A window is answered at the tick after the one that first sees it, once its Load has run.

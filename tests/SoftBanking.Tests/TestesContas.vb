@@ -8,30 +8,6 @@
         IniciaPrograma()
     End Sub
 
-    ''' <summary>Creates an account from the menu, which leaves it open.</summary>
-    Private Sub CriaConta(ByVal descricao As String, ByVal saldo As String, Optional ByVal recusada As Boolean = False)
-        Responde(Sub(f)
-                     CType(f, frmCriarContas).txtDescricao.Text = descricao
-                     CType(f, frmCriarContas).txtReceita.Text = saldo
-                     Clica(f, "OK")
-                 End Sub)
-        If recusada Then
-            ' Leaving the empty box and the OK button may each say so; then Cancel.
-            RespondeMsgBox("OK")
-            RespondeMsgBox("OK")
-            Responde(Sub(f) Clica(f, "Cancel"))
-        End If
-        frm2.ContasNova.PerformClick()
-    End Sub
-
-    ''' <summary>Opens the accounts list from the menu; each answer acts on it or on what it opens.</summary>
-    Private Sub AbreLista(ByVal ParamArray acoes() As Action(Of Form))
-        For Each acao As Action(Of Form) In acoes
-            Responde(acao)
-        Next
-        frm2.ContasAbrir.PerformClick()
-    End Sub
-
     <Test()> Public Sub ArrancaComAbertura_JanelaPrincipalEListaDeContas()
         ' Main reads the database beside the program, which under the test runner is its folder.
         Dim ficheiro As String = IO.Path.Combine(Application.StartupPath, variaveis.nomeBD)

@@ -1,0 +1,303 @@
+''' <summary>
+''' The main window with an account open: movements, their category and user menus, the filters,
+''' the categories and users trees, the account data and the password. Each job ends saved.
+''' </summary>
+<TestFixture()> Public Class TestesMovimentos
+
+    <SetUp()> Public Sub Prepara()
+        IniciaPrograma()
+        CriaConta("Casa", "100")
+    End Sub
+
+    Private Function IdTipo(ByVal categoria As String) As Integer
+        For Each t As DSMovimentos.TiposRow In gConta.DS.Tipos
+            If t.categoria = categoria Then Return t.ID
+        Next
+        Return -1
+    End Function
+
+    Private Function IdDono() As Integer
+        Return gConta.DS.Utilizadores(0).ID
+    End Function
+
+    ''' <summary>Fills the movement dialog that the next action opens, leaves its boxes and presses OK.</summary>
+    Private Sub Preenche(ByVal data As Date, ByVal descricao As String, ByVal credito As String, ByVal debito As String, ByVal tipo As Object, ByVal utilizador As Object)
+        Responde(Sub(f)
+                     Dim m As frmMovimento = CType(f, frmMovimento)
+                     m.txtDtInicio.Value = data
+                     m.txtDescricao.Text = descricao
+                     m.txtReceita.Text = credito
+                     m.txtDespesa.Text = debito
+                     m.cbCategorias.SelectedValue = tipo
+                     m.cbUtilizador.SelectedValue = utilizador
+                     m.ValidateChildren()
+                     Clica(m, "OK")
+                 End Sub)
+    End Sub
+
+    Private Sub InsereDois()
+        Preenche(#1/10/2025#, "Salário", "500", "0", IdTipo("Salary |  | "), IdDono())
+        frm2.gridInserirMov.PerformClick()
+        Preenche(#1/5/2025#, "Água", "0", "30", IdTipo("Home | Bills | Water"), DBNull.Value)
+        frm2.gridInserirMov.PerformClick()
+    End Sub
+
+    Private Function Coluna(ByVal nome As String) As Object()
+        Return (From v As DataRowView In gConta.DVMovimentos Select v(nome)).ToArray()
+    End Function
+
+    Private Sub Separador(ByVal botao As ToolBarButton)
+        Dispara(frm2.tbOpcoes, "OnButtonClick", New ToolBarButtonClickEventArgs(botao))
+    End Sub
+
+    Private Function No(ByVal arvore As TreeView, ByVal caminho As String) As TreeNode
+        Dim nos As TreeNodeCollection = arvore.Nodes
+        Dim achado As TreeNode = Nothing
+        For Each parte As String In Split(caminho, "/")
+            achado = Nothing
+            For Each n As TreeNode In nos
+                If n.Text = parte Then achado = n
+            Next
+            If achado Is Nothing Then Return Nothing
+            nos = achado.Nodes
+        Next
+        Return achado
+    End Function
+
+    Private Sub Seleciona(ByVal no As TreeNode)
+        no.EnsureVisible()
+        no.TreeView.SelectedNode = no
+    End Sub
+
+    <Test()> Public Sub InsereMovimentosEmOrdemDeDataComSaldo()
+        InsereDois()
+        Assert.AreEqual(New Object() {"Água", "Salário", "Initial Balance"}, Coluna("descrição"))
+        Assert.AreEqual(New Object() {-30D, 470D, 570D}, Coluna("saldo"))
+        Assert.AreEqual(New Object() {"Home | Bills | Water", "Salary |  | ", DBNull.Value}, Coluna("Categoria"))
+        Assert.AreEqual("3", frm2.txtMovimentos.Text)
+        Assert.AreEqual(Format(570D, "c"), frm2.txtSaldo.Text)
+        Assert.IsTrue(frm2.Text.EndsWith("*"))
+
+        frm2.ContasSalvar.PerformClick()
+        Assert.AreEqual(IdDono(), CInt(Consulta("select utilizador from Movimentos where descrição = 'Salário'")))
+        Assert.AreEqual(IdTipo("Home | Bills | Water"), CInt(Consulta("select tipo from Movimentos where descrição = 'Água'")))
+        Assert.AreEqual(30D, CDec(Consulta("select debito from Movimentos where descrição = 'Água'")))
+        Assert.IsFalse(frm2.Text.EndsWith("*"))
+    End Sub
+
+    <Test()> Public Sub ValoresDoMovimentoExclusivosENaoNumericoFicaZero()
+        frmMov.Inserir()
+        frmMov.Show()
+        frmMov.txtReceita.Text = "12"
+        Assert.AreEqual("0", frmMov.txtDespesa.Text, "a credit clears the debit")
+        frmMov.txtDespesa.Text = "7"
+        Assert.AreEqual("0", frmMov.txtReceita.Text, "a debit clears the credit")
+        frmMov.txtDespesa.Text = "abc"
+        frmMov.ValidateChildren()
+        Assert.AreEqual(0D, CDec(frmMov.txtDespesa.Text))
+        frmMov.Hide()
+    End Sub
+
+    <Test()> Public Sub EditaEApagaMovimentos()
+        InsereDois()
+        frm2.ContasSalvar.PerformClick()
+        frm2.grdMovimentos.CurrentRowIndex = 0
+        Preenche(#2/1/2025#, "Água de Fevereiro", "0", "45", IdTipo("Home | Bills | Water"), DBNull.Value)
+        frm2.gridEditarMov.PerformClick()
+        Assert.AreEqual(New Object() {"Salário", "Água de Fevereiro", "Initial Balance"}, Coluna("descrição"))
+        Assert.AreEqual(New Object() {500D, 455D, 555D}, Coluna("saldo"))
+
+        ' The Delete key deletes the grid's current movement.
+        frm2.grdMovimentos.CurrentRowIndex = 0
+        Dispara(frm2.grdMovimentos, "OnKeyDown", New KeyEventArgs(Keys.Delete))
+        Assert.AreEqual(New Object() {"Água de Fevereiro", "Initial Balance"}, Coluna("descrição"))
+        frm2.ContasSalvar.PerformClick()
+        Assert.AreEqual(0L, Consulta("select count(*) from Movimentos where descrição = 'Salário'"))
+        Assert.AreEqual(#2/1/2025#, CDate(Consulta("select data from Movimentos where descrição = 'Água de Fevereiro'")).Date)
+        Assert.AreEqual(45D, CDec(Consulta("select debito from Movimentos where descrição = 'Água de Fevereiro'")))
+    End Sub
+
+    <Test()> Public Sub MenusDeCategoriaEUtilizadorDoMovimento()
+        frm2.grdMovimentos.CurrentCell = New DataGridCell(0, GRID.CATEGORIA)
+        Dim casa As MenuItem = (From m As MenuItem In frm2.menuCategorias.MenuItems Where m.Text = "Home").First()
+        Dim agua As MenuItem = (From m As MenuItem In casa.MenuItems(0).MenuItems Where m.Text = "Water").First()
+        agua.PerformClick()
+        Dispara(frm2.menuCategorias, "OnPopup", EventArgs.Empty)
+        Assert.IsTrue(agua.Checked)
+        Assert.IsFalse(casa.MenuItems(1).Checked, "Rent is not ticked")
+        Assert.AreEqual("Home | Bills | Water", frm2.grdMovimentos(0, GRID.CATEGORIA))
+
+        frm2.grdMovimentos.CurrentCell = New DataGridCell(0, GRID.UTILIZADOR)
+        frm2.menuUtilizadores.MenuItems(0).PerformClick()
+        Dispara(frm2.menuUtilizadores, "OnPopup", EventArgs.Empty)
+        Assert.IsTrue(frm2.menuUtilizadores.MenuItems(0).Checked)
+        frm2.ContasSalvar.PerformClick()
+        Assert.AreEqual(IdTipo("Home | Bills | Water"), CInt(Consulta("select tipo from Movimentos")))
+        Assert.AreEqual(IdDono(), CInt(Consulta("select utilizador from Movimentos")))
+
+        ' The last item of each menu clears the cell.
+        frm2.menuCategorias.MenuItems(frm2.menuCategorias.MenuItems.Count - 1).PerformClick()
+        frm2.grdMovimentos.CurrentCell = New DataGridCell(0, GRID.UTILIZADOR)
+        frm2.menuUtilizadores.MenuItems(1).PerformClick()
+        frm2.ContasSalvar.PerformClick()
+        Assert.AreEqual(DBNull.Value, Consulta("select tipo from Movimentos"))
+        Assert.AreEqual(DBNull.Value, Consulta("select utilizador from Movimentos"))
+    End Sub
+
+    <Test()> Public Sub FiltraPorDatasCategoriasEUtilizadores()
+        InsereDois()
+        frm2.ContasSalvar.PerformClick()
+        frm2.btMore.PerformClick()
+        frm2.dtInicio.Value = #1/1/2025#
+        frm2.dtFim.Value = #1/7/2025#
+        frm2.chkDatas.Checked = True
+        Assert.AreEqual(New Object() {"Água"}, Coluna("descrição"))
+        frm2.dtFim.Value = #1/31/2025#
+        Assert.AreEqual(New Object() {"Água", "Salário"}, Coluna("descrição"))
+        Assert.AreEqual(Format(470D, "c"), frm2.txtSaldo.Text)
+        frm2.chkDatas.Checked = False
+        Assert.AreEqual("3", frm2.txtMovimentos.Text)
+
+        For Each n As TreeNode In frmCategoria.tvCategorias.Nodes
+            n.Checked = n.Text = "Salary"
+        Next
+        frmCategoria.CriaQuery()
+        frm2.chkCategorias.Checked = True
+        Assert.AreEqual(New Object() {"Salário", "Initial Balance"}, Coluna("descrição"))
+        frm2.chkCategorias.Checked = False
+        Assert.AreEqual("3", frm2.txtMovimentos.Text)
+
+        frmUtilizador.tvUtilizadores.Nodes(0).Checked = False
+        frmUtilizador.CriaQuery()
+        frm2.chkUtilizadores.Checked = True
+        Assert.AreEqual(New Object() {"Água", "Initial Balance"}, Coluna("descrição"))
+        frm2.chkUtilizadores.Checked = False
+        Assert.AreEqual("3", frm2.txtMovimentos.Text)
+    End Sub
+
+    <Test()> Public Sub ArvoreDeCategoriasTresNiveisSemBarraGuardaECancela()
+        InsereDois()
+        frm2.ContasSalvar.PerformClick()
+        Dim arvore As TreeView = frm2.tvCategorias
+        Separador(frm2.tbCategorias)
+        frm2.btCatModificar.PerformClick()
+
+        ' A third level takes no child.
+        Seleciona(No(arvore, "Home/Bills/Water"))
+        RespondeMsgBox("OK")
+        frm2.menuEditaCatIns.PerformClick()
+        ' "|" is refused, and the new node goes.
+        Seleciona(No(arvore, "Transport"))
+        RespondeMsgBox("OK")
+        frm2.menuEditaCatIns.PerformClick()
+        Edita(No(arvore, "Transport/"), "Bus|Train")
+        Assert.AreEqual(New String() {recursos.GetString("frmMovimentos.NaoPodeAdicionarCat"), recursos.GetString("frmMovimentos.CaracterNaoPermitido")}, mensagens.ToArray())
+        Assert.AreEqual(1, No(arvore, "Transport").Nodes.Count)
+
+        frm2.menuEditaCatIns.PerformClick()
+        Edita(No(arvore, "Transport/"), "Bus")
+        Seleciona(No(arvore, "Home/Rent"))
+        frm2.menuEditaCatEdit.PerformClick()
+        Edita(arvore.SelectedNode, "Mortgage")
+        Seleciona(No(arvore, "Home/Bills/Water"))
+        RespondeMsgBox("Yes")
+        frm2.menuEditaCatApagar.PerformClick()
+        frm2.btCatAceitar.PerformClick()
+
+        Dim conta As Integer = gConta.codigo
+        Assert.AreEqual(1L, Consulta("select count(*) from Tipos where conta = " & conta & " and nivel0 = 'Transport' and nivel1 = 'Bus'"))
+        Assert.AreEqual(1L, Consulta("select count(*) from Tipos where conta = " & conta & " and nivel1 = 'Mortgage'"))
+        Assert.AreEqual(0L, Consulta("select count(*) from Tipos where conta = " & conta & " and nivel2 = 'Water'"))
+        Assert.AreEqual(DBNull.Value, Consulta("select tipo from Movimentos where descrição = 'Água'"), "the movement loses the removed category")
+        Assert.IsNotNull(No(frm2.tvCategorias, "Transport/Bus"))
+
+        ' Cancel brings back the tree as saved.
+        frm2.btCatModificar.PerformClick()
+        Seleciona(No(arvore, "Transport/Fuel"))
+        frm2.menuEditaCatEdit.PerformClick()
+        Edita(arvore.SelectedNode, "Diesel")
+        frm2.btCatCancelar.PerformClick()
+        Assert.IsNotNull(No(frm2.tvCategorias, "Transport/Fuel"))
+        Assert.IsNull(No(frm2.tvCategorias, "Transport/Diesel"))
+    End Sub
+
+    <Test()> Public Sub UtilizadoresAcrescentaMudaRemoveMenosOUltimo()
+        Dim arvore As TreeView = frm2.tvUtilizadores
+        Separador(frm2.tbUtilizadores)
+        frm2.btUtModificar.PerformClick()
+        frm2.menuEditaUtilIns.PerformClick()
+        Edita(No(arvore, ""), "ana")
+        Seleciona(No(arvore, "owner"))
+        frm2.menuEditaUtilEdit.PerformClick()
+        Edita(arvore.SelectedNode, "dono")
+        frm2.btUtAceitar.PerformClick()
+        Dim conta As Integer = gConta.codigo
+        Assert.AreEqual("ana,dono", Consulta("select group_concat(login) from (select login from Utilizadores where conta = " & conta & " order by login)"))
+
+        frm2.btUtModificar.PerformClick()
+        Seleciona(No(arvore, "ana"))
+        RespondeMsgBox("Yes")
+        frm2.menuEditaUtilApagar.PerformClick()
+        Seleciona(No(arvore, "dono"))
+        RespondeMsgBox("OK")
+        frm2.menuEditaUtilApagar.PerformClick()
+        frm2.btUtAceitar.PerformClick()
+        Assert.AreEqual(recursos.GetString("frmMovimentos.UtilizadorObrigatorio"), mensagens(1))
+        Assert.AreEqual("dono", Consulta("select group_concat(login) from Utilizadores where conta = " & conta))
+    End Sub
+
+    <Test()> Public Sub DadosDaContaAceitaRecusaVaziaECancela()
+        Separador(frm2.tbGeral)
+        frm2.btDgModificar.PerformClick()
+        frm2.txtDescricao.Text = "Casa nova"
+        frm2.txtNib.Text = "0035 0001"
+        frm2.ValidateChildren()
+        frm2.btDgAceitar.PerformClick()
+        Assert.AreEqual("Casa nova", Consulta("select descrição from Contas"))
+        Assert.AreEqual("0035 0001", Consulta("select nib from Contas"))
+
+        frm2.btDgModificar.PerformClick()
+        frm2.txtDescricao.Text = ""
+        frm2.ValidateChildren()
+        RespondeMsgBox("OK")
+        frm2.btDgAceitar.PerformClick()
+        Assert.AreEqual(New String() {recursos.GetString("frmMovimentos.DescricaoContaObrigatorio")}, mensagens.ToArray())
+        frm2.btDgCancelar.PerformClick()
+        Assert.AreEqual("Casa nova", frm2.txtDescricao.Text)
+        Assert.AreEqual("Casa nova", Consulta("select descrição from Contas"))
+    End Sub
+
+    <Test()> Public Sub MudaPasswordComConfirmacaoEPedeANova()
+        Dim pede As Action(Of String, String, String) = Sub(actual, nova, confirmacao)
+                                                            Responde(Sub(f)
+                                                                         Dim p As frmPassword = CType(f, frmPassword)
+                                                                         p.txtOldPass.Text = actual
+                                                                         p.txtNewPass.Text = nova
+                                                                         p.txtNewPassConf.Text = confirmacao
+                                                                         Clica(p, "OK")
+                                                                     End Sub)
+                                                        End Sub
+        pede("", "abc", "abd")
+        RespondeMsgBox("OK")
+        pede("", "abc", "abc")
+        RespondeMsgBox("OK")
+        frm2.opcoesAlterarPass.PerformClick()
+        Assert.AreEqual("abc", Consulta("select [password] from Contas"))
+
+        pede("errada", "x", "x")
+        RespondeMsgBox("OK")
+        Responde(Sub(f) Clica(f, "Cancel"))
+        frm2.opcoesAlterarPass.PerformClick()
+        Assert.AreEqual(New String() {recursos.GetString("frmPassword.PassConfirmacaoErrada"), recursos.GetString("frmPassword.PassAlterada"), recursos.GetString("frmPassword.PassActualErrada")}, mensagens.ToArray())
+        Assert.AreEqual("abc", Consulta("select [password] from Contas"))
+
+        Dim pedida As Boolean
+        AbreLista(Sub(f) Clica(f, "Open"), Sub(f)
+                                                pedida = TypeOf f Is frmPasswordAsk
+                                                CType(f, frmPasswordAsk).txtPass.Text = "abc"
+                                                Clica(f, "OK")
+                                            End Sub)
+        Assert.IsTrue(pedida)
+        Assert.IsTrue(gConta.aberta)
+    End Sub
+End Class
