@@ -7,9 +7,10 @@ Public Class frmGraficos
     End Sub
 
     ''' <summary>
-    ''' Re-checked on every activation, because saving can happen while this window stays open.
+    ''' Re-checked on every activation, because saving can happen while this window stays open, and at
+    ''' Load, since a window that no window manager activates gets no Activated.
     ''' </summary>
-    Private Sub frmGraficos_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub frmGraficos_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated, MyBase.Load
         If movimentosAlterados Then
             lblAviso.Text = recursos.GetString("frmGraficos.lblAviso.Text")
         Else

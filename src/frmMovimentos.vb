@@ -302,6 +302,7 @@ Partial Friend Class frmMovimentos
         If e.Button Is tbContasNova Then ContasNova.PerformClick()
         If e.Button Is tbContasAbrir Then ContasAbrir.PerformClick()
         If e.Button Is tbContasSalvar Then ContasSalvar.PerformClick()
+        If e.Button Is tbGraficos Then menuGraficos.Show(tbPrincipal, New Point(e.Button.Rectangle.Left, e.Button.Rectangle.Bottom))
         If e.Button Is tbMovInserir Then gridInserirMov.PerformClick()
         If e.Button Is tbMovEditar Then gridEditarMov.PerformClick()
         If e.Button Is tbMovRemover Then gridApagarMov.PerformClick()
