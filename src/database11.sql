@@ -14,3 +14,5 @@ INSERT INTO Tipos (conta, nivel0, nivel1, nivel2) VALUES (-1, 'Home', 'Bills', '
 INSERT INTO Tipos (conta, nivel0, nivel1, nivel2) VALUES (-1, 'Salary', '', '');
 INSERT INTO Tipos (conta, nivel0, nivel1, nivel2) VALUES (-1, 'Transport', 'Fuel', '');
 INSERT INTO Utilizadores (conta, login, nome) VALUES (-1, 'owner', 'Account owner');
+-- The first row of Importacoes has no bank: it is the blank choice of the import wizard's bank list.
+INSERT INTO Importacoes (banco) VALUES (NULL);

@@ -21,6 +21,7 @@ Namespace Global.System.Data.OleDb
 
         Private mTexto As String = ""
         Friend mSqlite As Global.Mono.Data.Sqlite.SqliteConnection
+        Friend mFicheiro As FicheiroJet
 
         Public Sub New()
         End Sub
@@ -69,6 +70,7 @@ Namespace Global.System.Data.OleDb
 
         Public Overrides ReadOnly Property State() As ConnectionState
             Get
+                If mFicheiro IsNot Nothing Then Return ConnectionState.Open
                 If mSqlite Is Nothing Then Return ConnectionState.Closed
                 Return mSqlite.State
             End Get
@@ -78,12 +80,22 @@ Namespace Global.System.Data.OleDb
             If State = ConnectionState.Open Then
                 Throw New InvalidOperationException("The connection is already open.")
             End If
+            ' "Excel 8.0" and "Text" are Jet's file drivers (OleDbFicheiros.vb).
+            Dim extra As String = Propriedade("Extended Properties")
+            If extra.StartsWith("Excel") Or extra.StartsWith("Text") Then
+                mFicheiro = New FicheiroJet(DataSource, extra.StartsWith("Excel"))
+                Exit Sub
+            End If
             ' Jet opens an existing database only; SQLite would make an empty one.
             mSqlite = New Global.Mono.Data.Sqlite.SqliteConnection("Data Source=" & DataSource & ";FailIfMissing=True")
             mSqlite.Open()
         End Sub
 
         Public Overrides Sub Close()
+            If mFicheiro IsNot Nothing Then
+                mFicheiro.Fecha()
+                mFicheiro = Nothing
+            End If
             If mSqlite IsNot Nothing Then
                 mSqlite.Close()
                 mSqlite = Nothing
@@ -100,6 +112,7 @@ Namespace Global.System.Data.OleDb
 
         ''' <summary>The tables of the open database, one row each, named in TABLE_NAME.</summary>
         Public Function GetOleDbSchemaTable(ByVal schema As Guid, ByVal restricoes As Object()) As DataTable
+            If mFicheiro IsNot Nothing Then Return mFicheiro.Tabelas()
             Dim tabelas As New DataTable("Tables")
             Dim da As New OleDbDataAdapter("select name as TABLE_NAME from sqlite_master where type = 'table' order by name", Me)
             da.Fill(tabelas)
@@ -489,6 +502,9 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Public Overrides Function ExecuteNonQuery() As Integer
+            If mLigacao.mFicheiro IsNot Nothing Then
+                Return mLigacao.mFicheiro.Executa(mTexto, (From p As OleDbParameter In mParametros Select p.Value).ToList())
+            End If
             Return ComandoSqlite().ExecuteNonQuery()
         End Function
 
@@ -497,6 +513,7 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Protected Overrides Function ExecuteDbDataReader(ByVal behavior As CommandBehavior) As Global.System.Data.Common.DbDataReader
+            If mLigacao.mFicheiro IsNot Nothing Then Return mLigacao.mFicheiro.Le(mTexto).CreateDataReader()
             Return ComandoSqlite().ExecuteReader(behavior)
         End Function
     End Class

@@ -79,7 +79,7 @@
         CriaConta("Nova", "7")
         frm2.ContasFechar.PerformClick()
         Dim velha As Object = Consulta("select ID from Contas where descrição = 'Velha'")
-        AbreLista(Sub(f) Clica(f, "Delete"), Sub(f) Clica(f, "Yes"), Sub(f) Clica(f, "OK"), Sub(f) f.Close())
+        AbreLista(Sub(f) Clica(f, "Remove"), Sub(f) Clica(f, "Yes"), Sub(f) Clica(f, "OK"), Sub(f) f.Close())
         For Each tabela As String In {"Movimentos", "Tipos", "Utilizadores"}
             Assert.AreEqual(0L, Consulta("select count(*) from " & tabela & " where conta = " & velha), tabela)
         Next
