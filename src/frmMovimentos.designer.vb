@@ -1253,7 +1253,7 @@ Partial Class frmMovimentos
         '
         'timerAnuncios
         '
-        Me.timerAnuncios.Interval = 30000
+        Me.timerAnuncios.Interval = 10000
         '
         'frmMovimentos
         '

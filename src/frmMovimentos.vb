@@ -25,6 +25,10 @@ Partial Friend Class frmMovimentos
     'Variavel para guardar o estado da checkbox das categorias no estado anterior ao fecho dÉste
     Private frmGrafico As frmGraficos
     'Variavel para indicar um formulario de graficos
+    Private anuncios As DataTable
+    'Tabela dos anuncios, lida de urlAnuncios
+    Private anuncioActual As Integer = -1
+    'Anuncio que pbLogotipo mostra
 #End Region
 #Region "propriedades controlo"
     ''' <summary>
@@ -130,6 +134,12 @@ Partial Friend Class frmMovimentos
         UT_LIMPAR = recursos.GetString("frmMovimentos.UT_LIMPAR")
         CAT_LIMPAR = recursos.GetString("frmMovimentos.CAT_LIMPAR")
         btMore.Text = recursos.GetString("frmMovimentos.btMore.Text")
+        ' The urlAnuncios setting gives the ads table, beside the program when the path is relative.
+        urlAnuncios = Configuration.ConfigurationManager.AppSettings("urlAnuncios")
+        If urlAnuncios <> "" Then
+            urlAnuncios = IO.Path.Combine(Application.StartupPath, urlAnuncios)
+            timerAnuncios.Start()
+        End If
     End Sub
 
     ''' <summary>
@@ -431,6 +441,51 @@ Partial Friend Class frmMovimentos
             botoes(i).Pushed = botoes(i) Is e.Button
             paineis(i).Visible = botoes(i) Is e.Button
         Next
+    End Sub
+
+
+    Private Sub ajudaAjuda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ajudaAjuda.Click
+        Help.ShowHelp(Me, IO.Path.Combine(Application.StartupPath, "SoftBanking.htm"))
+    End Sub
+
+    ''' <summary>The help page's index; Mono's Help.ShowHelpIndex opens nothing, so the anchor asks for it.</summary>
+    Private Sub AjudaIndice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AjudaIndice.Click
+        Help.ShowHelp(Me, IO.Path.Combine(Application.StartupPath, "SoftBanking.htm") & "#index")
+    End Sub
+
+    ''' <summary>Help.ShowHelp opens an http address in the browser.</summary>
+    Private Sub AjudaHomePage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AjudaHomePage.Click
+        Help.ShowHelp(Me, "http://www.jalrorex.net/softbanking")
+    End Sub
+
+    Private Sub AjudaSobre_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AjudaSobre.Click
+        Dim sobre As New FrmSobre()
+        sobre.ShowDialog()
+    End Sub
+
+    Private Sub ajudaRegistar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ajudaRegistar.Click
+        Dim dlg As New frmRegister()
+        dlg.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the next ad of the ads table (read once from urlAnuncios: rows of imagem, a picture
+    ''' beside the table, and ligacao, its link) in pbLogotipo.
+    ''' </summary>
+    Private Sub timerAnuncios_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles timerAnuncios.Tick
+        If anuncios Is Nothing Then
+            Dim tabela As New DataSet
+            tabela.ReadXml(urlAnuncios)
+            anuncios = tabela.Tables(0)
+        End If
+        anuncioActual = (anuncioActual + 1) Mod anuncios.Rows.Count
+        pbLogotipo.Image = Image.FromFile(IO.Path.Combine(IO.Path.GetDirectoryName(urlAnuncios), CStr(anuncios.Rows(anuncioActual)("imagem"))))
+    End Sub
+
+    ''' <summary>A click opens the link of the ad on show.</summary>
+    Private Sub pbLogotipo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbLogotipo.Click
+        If pbLogotipo.Image Is Nothing Then Exit Sub
+        Help.ShowHelp(Me, CStr(anuncios.Rows(anuncioActual)("ligacao")))
     End Sub
 
 End Class
