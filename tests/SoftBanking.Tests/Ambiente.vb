@@ -95,6 +95,39 @@ Module Ambiente
         no.EndEdit(False)
     End Sub
 
+    ''' <summary>
+    ''' Runs Main to its message loop; the accounts list that it opens is closed, and then the main
+    ''' window, which ends the loop. lista gets the list and whether the main window showed.
+    ''' </summary>
+    Public Sub Arranca(Optional ByVal lista As Action(Of Form, Boolean) = Nothing)
+        Responde(Sub(f)
+                     If lista IsNot Nothing Then lista(f, frm2.Visible)
+                     f.Close()
+                     Dim fecho As New Timer With {.Interval = 100}
+                     AddHandler fecho.Tick, Sub()
+                                                fecho.Stop()
+                                                frm2.Close()
+                                            End Sub
+                     fecho.Start()
+                 End Sub)
+        variaveis.Main()
+    End Sub
+
+    ''' <summary>The node at caminho ("a/b/c"), or Nothing.</summary>
+    Public Function No(ByVal arvore As TreeView, ByVal caminho As String) As TreeNode
+        Dim nos As TreeNodeCollection = arvore.Nodes
+        Dim achado As TreeNode = Nothing
+        For Each parte As String In Split(caminho, "/")
+            achado = Nothing
+            For Each n As TreeNode In nos
+                If n.Text = parte Then achado = n
+            Next
+            If achado Is Nothing Then Return Nothing
+            nos = achado.Nodes
+        Next
+        Return achado
+    End Function
+
     ''' <summary>Creates an account from the menu, which leaves it open.</summary>
     Public Sub CriaConta(ByVal descricao As String, ByVal saldo As String, Optional ByVal recusada As Boolean = False)
         Responde(Sub(f)

@@ -73,16 +73,7 @@
         Dim antiga As String = BaseAnterior("1.0.0", 1)
         AoLadoDoPrograma(antiga, Sub()
                                      Responde(Sub(f) Clica(f, "Import Accounts"))
-                                     Responde(Sub(f)
-                                                  f.Close()
-                                                  Dim fecho As New Timer With {.Interval = 100}
-                                                  AddHandler fecho.Tick, Sub()
-                                                                             fecho.Stop()
-                                                                             frm2.Close()
-                                                                         End Sub
-                                                  fecho.Start()
-                                              End Sub)
-                                     variaveis.Main()
+                                     Arranca()
                                  End Sub)
         Assert.IsFalse(IO.File.Exists(antiga), "the old database is removed")
         ' Every clashing ID moved up by the current maximum, and the references with it.

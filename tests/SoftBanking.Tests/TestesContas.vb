@@ -15,18 +15,10 @@
         Dim lista As Form = Nothing
         Dim principalVisivel As Boolean
         Try
-            Responde(Sub(f)
-                         lista = f
-                         principalVisivel = frm2.Visible
-                         f.Close()
-                         Dim fecho As New Timer With {.Interval = 100}
-                         AddHandler fecho.Tick, Sub()
-                                                    fecho.Stop()
-                                                    frm2.Close()
-                                                End Sub
-                         fecho.Start()
-                     End Sub)
-            variaveis.Main()
+            Arranca(Sub(f, visivel)
+                        lista = f
+                        principalVisivel = visivel
+                    End Sub)
         Finally
             IO.File.Delete(ficheiro)
         End Try

@@ -13,19 +13,6 @@
         dlg.btOk.PerformClick()
     End Sub
 
-    Private Function No(ByVal arvore As TreeView, ByVal caminho As String) As TreeNode
-        Dim nos As TreeNodeCollection = arvore.Nodes
-        Dim achado As TreeNode = Nothing
-        For Each parte As String In Split(caminho, "/")
-            achado = Nothing
-            For Each n As TreeNode In nos
-                If n.Text = parte Then achado = n
-            Next
-            nos = achado.Nodes
-        Next
-        Return achado
-    End Function
-
     Private Function IdTipo(ByVal nivel0 As String, ByVal nivel1 As String, ByVal nivel2 As String) As Integer
         For Each t As DSMovimentos.TiposRow In gConta.DS.Tipos
             If t.nivel0 = nivel0 And t.nivel1 = nivel1 And t.nivel2 = nivel2 Then Return t.ID

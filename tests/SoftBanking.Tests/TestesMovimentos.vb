@@ -50,20 +50,6 @@
         Dispara(frm2.tbOpcoes, "OnButtonClick", New ToolBarButtonClickEventArgs(botao))
     End Sub
 
-    Private Function No(ByVal arvore As TreeView, ByVal caminho As String) As TreeNode
-        Dim nos As TreeNodeCollection = arvore.Nodes
-        Dim achado As TreeNode = Nothing
-        For Each parte As String In Split(caminho, "/")
-            achado = Nothing
-            For Each n As TreeNode In nos
-                If n.Text = parte Then achado = n
-            Next
-            If achado Is Nothing Then Return Nothing
-            nos = achado.Nodes
-        Next
-        Return achado
-    End Function
-
     Private Sub Seleciona(ByVal no As TreeNode)
         no.EnsureVisible()
         no.TreeView.SelectedNode = no
