@@ -59,10 +59,10 @@ Public Class frmMovimento
             DR = gConta.DVMovimentos.Table.NewRow()
             DR("conta") = gConta.codigo
             ' The far-future date makes the new row sort last in the date-sorted view, so the last
-            ' view row index below addresses it until the real date is written.
+            ' table row index below addresses it until the real date is written.
             DR("data") = #12/31/9998#
             gConta.DVMovimentos.Table.Rows.Add(DR)
-            frm2.grdMovimentos.CurrentRowIndex = gConta.DVMovimentos.Count - 1
+            frm2.grdMovimentos.CurrentRowIndex = gConta.DVMovimentos.Table.Rows.Count - 1
         End If
 
         With gConta.DVMovimentos.Item(frm2.grdMovimentos.CurrentRowIndex)

@@ -97,7 +97,12 @@
         frm2.grdMovimentos.CurrentRowIndex = 0
         Dispara(frm2.grdMovimentos, "OnKeyDown", New KeyEventArgs(Keys.Delete))
         Assert.AreEqual(New Object() {"Água de Fevereiro", "Initial Balance"}, Coluna("descrição"))
+        ' An insert after an unsaved delete fills the new row, not another.
+        Preenche(#3/1/2025#, "Luz", "0", "20", DBNull.Value, DBNull.Value)
+        frm2.gridInserirMov.PerformClick()
+        Assert.AreEqual(New Object() {"Água de Fevereiro", "Luz", "Initial Balance"}, Coluna("descrição"))
         frm2.ContasSalvar.PerformClick()
+        Assert.AreEqual(1L, Consulta("select count(*) from Movimentos where descrição = 'Luz'"))
         Assert.AreEqual(0L, Consulta("select count(*) from Movimentos where descrição = 'Salário'"))
         Assert.AreEqual(#2/1/2025#, CDate(Consulta("select data from Movimentos where descrição = 'Água de Fevereiro'")).Date)
         Assert.AreEqual(45D, CDec(Consulta("select debito from Movimentos where descrição = 'Água de Fevereiro'")))
