@@ -179,7 +179,6 @@ Partial Friend Class frmMovimentos
         MudarMovimentosAlterados(False)
         CategoriasRefresh()
         UtilizadoresRefresh()
-        frmMov.Inicializa()
         BindCampos()
         filtroMovimentos = ""
         filtroCategorias = frmCategoria.Devolve()

@@ -6,11 +6,7 @@
 
     <SetUp()> Public Sub Prepara()
         IniciaPrograma()
-        Dim dlg As New frmCriarContas
-        dlg.Show()
-        dlg.txtDescricao.Text = "Casa"
-        dlg.txtReceita.Text = "100"
-        dlg.btOk.PerformClick()
+        CriaConta("Casa", "100")
     End Sub
 
     Private Function IdTipo(ByVal nivel0 As String, ByVal nivel1 As String, ByVal nivel2 As String) As Integer
