@@ -13,6 +13,15 @@ Public Class FrmSobre
         Me.Text = recursos.GetString("FrmSobre.Text")
     End Sub
 
+    ''' <summary>
+    ''' Main refreshes the splash after each start-up step, before any message loop runs: Mono paints
+    ''' only when the messages waiting are handled.
+    ''' </summary>
+    Public Overrides Sub Refresh()
+        MyBase.Refresh()
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>Load runs at the first Show, after Main has set numeroSerie.</summary>
     Private Sub FrmSobre_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lblNome.Text = Application.ProductName

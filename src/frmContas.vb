@@ -28,10 +28,6 @@ Public Class frmContas
         Label1.Text = recursos.GetString("frmContas.Label1.Text")
         Label2.Text = recursos.GetString("frmContas.Label2.Text")
         Me.Text = recursos.GetString("frmContas.Text")
-
-        ' Mono's DataGrid takes a CurrentRowIndex only once its window exists, and Main fills the
-        ' grid before the first Show.
-        Dim janela As IntPtr = dgContas.Handle
     End Sub
 
     'Preenche a ligação à tabela de contas.
@@ -52,8 +48,20 @@ Public Class frmContas
         End If
     End Sub
 
+    ' Mono's DataGrid keeps Enter for itself (ProcessDialogKey), so its KeyDown is raised from here.
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
+        If keyData <> Keys.Enter OrElse Not dgContas.Focused Then Return MyBase.ProcessCmdKey(msg, keyData)
+        dgContas_KeyDown(dgContas, New KeyEventArgs(keyData))
+        Return True
+    End Function
+
     Public Sub PreencheGrid()
         Ligacoes()
+        ' Mono's DataGrid takes a CurrentRowIndex only while its window exists, which Main's first
+        ' fill comes before and each close of the list ends. Bound while its view goes from no row
+        ' to rows, it stops taking a current row, so the old source goes first.
+        Dim janela As IntPtr = dgContas.Handle
+        dgContas.DataSource = Nothing
         dt.Clear()
         dt.TableName = "contas"
         dv.Table = dt
@@ -61,8 +69,6 @@ Public Class frmContas
         dv.AllowEdit = False
         dv.AllowNew = False
         OleDbContas.Fill(dt)
-        ' Mono's DataGrid counts its rows again only for a new source, so the old one goes first.
-        dgContas.DataSource = Nothing
         dgContas.DataSource = dv
 
         ' Posiciona o cursor no primeiro registo da grelha.

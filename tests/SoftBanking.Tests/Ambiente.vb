@@ -82,6 +82,14 @@ Module Ambiente
         Next
     End Sub
 
+    ''' <summary>A click in the middle of a grid's cell, as the mouse gives it.</summary>
+    Public Sub ClicaCelula(ByVal grelha As DataGrid, ByVal linha As Integer, ByVal coluna As Integer)
+        Dim celula As Rectangle = grelha.GetCellBounds(linha, coluna)
+        Dim rato As New MouseEventArgs(MouseButtons.Left, 1, celula.X + celula.Width \ 2, celula.Y + celula.Height \ 2, 0)
+        Dispara(grelha, "OnMouseDown", rato)
+        Dispara(grelha, "OnMouseUp", rato)
+    End Sub
+
     ''' <summary>Calls a protected member, as the control itself would (OnButtonClick, OnPopup).</summary>
     Public Sub Dispara(ByVal alvo As Object, ByVal metodo As String, ByVal ParamArray argumentos() As Object)
         alvo.GetType().GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(alvo, argumentos)

@@ -79,6 +79,32 @@
         Assert.AreEqual(6L, Consulta("select count(*) from Tipos where conta = -1"), "the templates stay")
     End Sub
 
+    <Test()> Public Sub ListaDeContasAbreApagaEAbreComEnterALinhaClicada()
+        CriaConta("Primeira", "1")
+        CriaConta("Segunda", "2")
+        CriaConta("Terceira", "3")
+        frm2.ContasFechar.PerformClick()
+        AbreLista(Sub(f)
+                      ClicaCelula(frmConta.dgContas, 1, frmContas.campos.DESCRICAO)
+                      Clica(f, "Open")
+                  End Sub)
+        Assert.AreEqual(strCaption & " - Segunda", frm2.Text)
+        Assert.AreEqual(New Object() {2D}, (From v As DataRowView In gConta.DVMovimentos Select v("credito")).ToArray())
+
+        Dim enter As Message = Message.Create(IntPtr.Zero, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)
+        AbreLista(Sub(f)
+                      ClicaCelula(frmConta.dgContas, 2, frmContas.campos.DESCRICAO)
+                      Clica(f, "Remove")
+                  End Sub, Sub(f) Clica(f, "Yes"), Sub(f) Clica(f, "OK"), Sub(f)
+                                                                          ClicaCelula(frmConta.dgContas, 1, frmContas.campos.DESCRICAO)
+                                                                          frmConta.dgContas.Focus()
+                                                                          frmConta.dgContas.PreProcessMessage(enter)
+                                                                          If f.Visible Then f.Close()
+                                                                      End Sub)
+        Assert.AreEqual("Primeira,Segunda", Consulta("select group_concat(descrição) from Contas"))
+        Assert.AreEqual(strCaption & " - Segunda", frm2.Text, "Enter opens the row")
+    End Sub
+
     <Test()> Public Sub GuardaFechaEReabreAConta()
         CriaConta("Casa", "100")
         Dim linha As DSMovimentos.MovimentosRow = gConta.DS.Movimentos(0)
