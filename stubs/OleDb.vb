@@ -477,6 +477,7 @@ Namespace Global.System.Data.OleDb
         ''' <summary>
         ''' Rewrites the Jet forms that SQLite reads otherwise: "delete * from", "+" beside a text
         ''' literal, #MM-dd-yyyy# dates, Date(), Format(x,'yyyy-mm'), Format(x,'yyyy') and year(x).
+        ''' Sum(x) becomes total(x), a real number, as Jet answers a Currency sum with its cents.
         ''' </summary>
         Friend Shared Function TraduzSql(ByVal sql As String) As String
             Dim opcoes As Global.System.Text.RegularExpressions.RegexOptions = Global.System.Text.RegularExpressions.RegexOptions.IgnoreCase
@@ -489,6 +490,7 @@ Namespace Global.System.Data.OleDb
             sql = r("\bFormat\(([^,()]+),\s*'yyyy-mm'\)", "strftime('%Y-%m', $1)")
             sql = r("\bFormat\(([^,()]+),\s*'yyyy'\)", "strftime('%Y', $1)")
             sql = r("\byear\(([^()]+)\)", "cast(strftime('%Y', $1) as integer)")
+            sql = r("\bSum\(", "total(")
             Return sql
         End Function
 

@@ -93,6 +93,13 @@
         Assert.AreEqual(New String() {Format(150D, "c") & " (83.33%)  - Food=83.33", Format(30D, "c") & " (16.67%)  - Home Bills Water=16.67"}, Grelha(Abre(frm2.grafDespCategoriaD)))
     End Sub
 
+    <Test()> Public Sub SomasComCentimosDepoisDeUmaSomaInteira()
+        Movimento(#2/10/2025#, 0D, 40.25D, "Home | Bills | Water", CInt(Consulta("select ID from Utilizadores where login = 'ana'")))
+        frm2.ContasSalvar.PerformClick()
+        Assert.AreEqual(New String() {Format(150D, "c") & " (68.10%)  - Food=68.1", Format(70.25D, "c") & " (31.90%)  - Home Bills Water=31.9"}, Grelha(Abre(frm2.grafDespCategoriaD)))
+        Assert.Contains("2025-02/=-70.25", Grelha(Abre(frm2.grafEvolucaoSaldoM)))
+    End Sub
+
     <Test()> Public Sub MacaPorUtilizador()
         CollectionAssert.AreEquivalent(New String() {Format(100D, "c") & " (55.56%)  - owner=55.56", Format(80D, "c") & " (44.44%)  - ana=44.44"}, Grelha(Abre(frm2.grafDespUtilizador)))
     End Sub
