@@ -140,11 +140,12 @@ Friend Class Conta
         'DVMovimentos
         '
         Me.DVMovimentos.AllowDelete = False
-        Me.DVMovimentos.AllowNew = True
+        Me.DVMovimentos.AllowNew = False
         Me.DVMovimentos.Table = Me.DS.Movimentos
         Me.DVMovimentos.RowStateFilter = System.Data.DataViewRowState.CurrentRows
         ' The view sorts by data ascending, overriding the select's DESC order for anything bound
-        ' to it. CurrentRows hides rows marked deleted. The view itself refuses deletes.
+        ' to it. CurrentRows hides rows marked deleted. The view itself refuses deletes, and new
+        ' rows, which come through the table: Mono's DataGrid opens no edit in an empty grid then.
         Me.DVMovimentos.Sort = "data"
         '
         'DAContas

@@ -375,8 +375,8 @@ Partial Friend Class frmMovimentos
     Private Sub chkDatas_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkDatas.CheckedChanged
         If chkDatas.CheckState = CheckState.Checked Then
             ' RowFilter date literals between # signs are read in month-day-year order, whatever
-            ' the UI culture.
-            filtroDatas = "data >= #" & Format(dtInicio.Value, "MM-dd-yyyy") & "# and data <= #" & Format(dtFim.Value, "MM-dd-yyyy") & "# "
+            ' the UI culture. A movement keeps the time it was entered, so the end is the next day.
+            filtroDatas = "data >= #" & Format(dtInicio.Value, "MM-dd-yyyy") & "# and data < #" & Format(dtFim.Value.AddDays(1), "MM-dd-yyyy") & "# "
         Else
             ' When unticked, the clause spans the picker's whole allowed range, so every row
             ' passes.

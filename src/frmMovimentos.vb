@@ -209,7 +209,11 @@ Partial Friend Class frmMovimentos
         If filtro <> "" And filtroMovimentos <> "" Then
             filtro = "(" & filtro & ") or ID in (" & Mid(filtroMovimentos, 1, Len(filtroMovimentos) - 1) & ")"
         End If
+        ' Mono's DataGrid, bound while its view comes back from no row, shows none and keeps its
+        ' current row, so it leaves an empty view while the filter changes.
+        If dv.Count = 0 Then grdMovimentos.DataSource = Nothing
         dv.RowFilter = filtro
+        If grdMovimentos.DataSource Is Nothing Then grdMovimentos.DataSource = dv
         CalculaSaldo()
     End Sub
 
@@ -231,6 +235,8 @@ Partial Friend Class frmMovimentos
         Next
         txtMovimentos.Text = CStr(dv.Count)
         txtSaldo.Text = Format(saldo, "c")
+        ' Mono's DataGrid paints a changed value only when it is told to.
+        grdMovimentos.Invalidate()
     End Sub
 
     ''' <summary>
@@ -241,12 +247,46 @@ Partial Friend Class frmMovimentos
         ' A value put in through the grid waits in the row's edit until the edit ends.
         Me.BindingContext(gConta.DVMovimentos).EndCurrentEdit()
         gConta.DAContas.Update(gConta.DS.Contas)
-        gConta.DAUtilizadores.Update(gConta.DS.Utilizadores)
-        gConta.DACategorias.Update(gConta.DS.Tipos)
-        gConta.DAMovimentos.Update(gConta.DS.Movimentos)
+        Dim utilizadores As Boolean = GuardaComIdsDoFicheiro(gConta.DAUtilizadores, gConta.DS.Utilizadores, "login")
+        Dim categorias As Boolean = GuardaComIdsDoFicheiro(gConta.DACategorias, gConta.DS.Tipos, "tipo")
+        GuardaComIdsDoFicheiro(gConta.DAMovimentos, gConta.DS.Movimentos, Nothing)
+        ' The trees, menus and filters hold the IDs of the users and categories too.
+        If utilizadores Then UtilizadoresRefresh() : filtroUtilizadores = frmUtilizador.Devolve()
+        If categorias Then CategoriasRefresh() : filtroCategorias = frmCategoria.Devolve()
         filtroMovimentos = ""
         MudarMovimentosAlterados(False)
     End Sub
+
+    ''' <summary>
+    ''' Saves one table of the account. The file gives each row that it inserts an ID of its own
+    ''' (@@IDENTITY), which the row then takes, and the movements' column that refers to the table
+    ''' (referencia) follows. True when an ID changed.
+    ''' </summary>
+    Private Function GuardaComIdsDoFicheiro(ByVal da As OleDb.OleDbDataAdapter, ByVal tabela As DataTable, ByVal referencia As String) As Boolean
+        Dim dados As New Collections.Generic.Dictionary(Of DataRow, Integer)
+        Dim identidade As OleDb.OleDbRowUpdatedEventHandler = Sub(s, e)
+                                                                   If e.StatementType = StatementType.Insert Then dados(e.Row) = CInt(New OleDb.OleDbCommand("SELECT @@IDENTITY", DbLigacao).ExecuteScalar())
+                                                               End Sub
+        AddHandler da.RowUpdated, identidade
+        da.Update(tabela)
+        RemoveHandler da.RowUpdated, identidade
+        ' Through negative IDs first, so that no row takes an ID that another one still holds.
+        Dim mudou As Boolean = False
+        For Each sinal As Integer In New Integer() {-1, 1}
+            For Each dado As Collections.Generic.KeyValuePair(Of DataRow, Integer) In dados
+                Dim antigo As Integer = dado.Key("ID")
+                If antigo = dado.Value Then Continue For
+                mudou = True
+                dado.Key("ID") = sinal * dado.Value
+                dado.Key.AcceptChanges()
+                If referencia Is Nothing Then Continue For
+                For Each movimento As DataRow In gConta.DS.Movimentos.Select(referencia & " = " & antigo)
+                    movimento(referencia) = sinal * dado.Value
+                Next
+            Next
+        Next
+        Return mudou
+    End Function
 
     Public Sub CriaMenuCategorias(ByVal tiposTemp As DSMovimentos.TiposDataTable)
         ' Apaga todos os itens de menu

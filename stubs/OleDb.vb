@@ -477,7 +477,8 @@ Namespace Global.System.Data.OleDb
         ''' <summary>
         ''' Rewrites the Jet forms that SQLite reads otherwise: "delete * from", "+" beside a text
         ''' literal, #MM-dd-yyyy# dates, Date(), Format(x,'yyyy-mm'), Format(x,'yyyy') and year(x).
-        ''' Sum(x) becomes total(x), a real number, as Jet answers a Currency sum with its cents.
+        ''' Sum(x) becomes total(x), a real number, as Jet answers a Currency sum with its cents;
+        ''' @@IDENTITY, the last AutoNumber given on the connection, is SQLite's last_insert_rowid().
         ''' </summary>
         Friend Shared Function TraduzSql(ByVal sql As String) As String
             Dim opcoes As Global.System.Text.RegularExpressions.RegexOptions = Global.System.Text.RegularExpressions.RegexOptions.IgnoreCase
@@ -491,6 +492,7 @@ Namespace Global.System.Data.OleDb
             sql = r("\bFormat\(([^,()]+),\s*'yyyy'\)", "strftime('%Y', $1)")
             sql = r("\byear\(([^()]+)\)", "cast(strftime('%Y', $1) as integer)")
             sql = r("\bSum\(", "total(")
+            sql = r("@@IDENTITY", "last_insert_rowid()")
             Return sql
         End Function
 
@@ -569,6 +571,27 @@ Namespace Global.System.Data.OleDb
                 MyBase.DeleteCommand = value
             End Set
         End Property
+
+        ''' <summary>Raised after each row that Update writes, while the connection is open.</summary>
+        Public Event RowUpdated As OleDbRowUpdatedEventHandler
+
+        Protected Overrides Function CreateRowUpdatedEvent(ByVal dataRow As DataRow, ByVal command As IDbCommand, ByVal statementType As StatementType, ByVal tableMapping As Global.System.Data.Common.DataTableMapping) As Global.System.Data.Common.RowUpdatedEventArgs
+            Return New OleDbRowUpdatedEventArgs(dataRow, command, statementType, tableMapping)
+        End Function
+
+        Protected Overrides Sub OnRowUpdated(ByVal value As Global.System.Data.Common.RowUpdatedEventArgs)
+            RaiseEvent RowUpdated(Me, CType(value, OleDbRowUpdatedEventArgs))
+        End Sub
+    End Class
+
+    Public Delegate Sub OleDbRowUpdatedEventHandler(ByVal sender As Object, ByVal e As OleDbRowUpdatedEventArgs)
+
+    Public NotInheritable Class OleDbRowUpdatedEventArgs
+        Inherits Global.System.Data.Common.RowUpdatedEventArgs
+
+        Public Sub New(ByVal dataRow As DataRow, ByVal command As IDbCommand, ByVal statementType As StatementType, ByVal tableMapping As Global.System.Data.Common.DataTableMapping)
+            MyBase.New(dataRow, command, statementType, tableMapping)
+        End Sub
     End Class
 
 End Namespace

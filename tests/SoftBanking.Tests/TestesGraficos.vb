@@ -135,6 +135,17 @@
         Assert.AreEqual(New String() {"2024/=1000", "2025/=-180", Today.Year & "/=100"}, Grelha(Abre(frm2.grafEvolucaoSaldoA)))
     End Sub
 
+    <Test()> Public Sub FiltroAteUmDiaTemOsMovimentosDeTodoEsseDia()
+        Movimento(#1/15/2025 3:30:00 PM#, 0D, 7D, "Food |  | ", CInt(Consulta("select ID from Utilizadores where login = 'ana'")))
+        frm2.ContasSalvar.PerformClick()
+        frm2.btMore.PerformClick()
+        frm2.dtInicio.Value = #1/15/2025#
+        frm2.dtFim.Value = #1/15/2025#
+        frm2.chkDatas.Checked = True
+        Assert.AreEqual(New Object() {50D, 7D}, (From v As DataRowView In gConta.DVMovimentos Select v("debito")).ToArray())
+        Assert.AreEqual(New String() {"2025-01/=-57"}, Grelha(Abre(frm2.grafEvolucaoSaldoM)))
+    End Sub
+
     <Test()> Public Sub FiltrosDaGrelhaPassamParaOSqlEVazioDaGraficoVazio()
         frm2.btMore.PerformClick()
         frm2.dtInicio.Value = #1/1/2025#

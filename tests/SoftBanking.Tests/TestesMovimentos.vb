@@ -108,6 +108,76 @@
         Assert.AreEqual(45D, CDec(Consulta("select debito from Movimentos where descrição = 'Água de Fevereiro'")))
     End Sub
 
+    <Test()> Public Sub LinhasNovasTomamOsIdsDoFicheiroEUmaMudancaSeguinteChegaLa()
+        ' An insert and a delete before the save spend an ID that the file does not give.
+        Preenche(#1/10/2025#, "A", "5", "0", DBNull.Value, DBNull.Value)
+        frm2.gridInserirMov.PerformClick()
+        frm2.gridApagarMov.PerformClick()
+        Preenche(#1/11/2025#, "B", "7", "0", DBNull.Value, DBNull.Value)
+        frm2.gridInserirMov.PerformClick()
+        ' The category and the user of the highest ID go, new ones come, and B refers to them.
+        gConta.DS.Tipos(gConta.DS.Tipos.Count - 1).Delete()
+        gConta.DS.Utilizadores(0).Delete()
+        Dim tipo As DSMovimentos.TiposRow = gConta.DS.Tipos.AddTiposRow(gConta.codigo, "Gifts", "", "", "Gifts |  | ")
+        Dim utilizador As DSMovimentos.UtilizadoresRow = gConta.DS.Utilizadores.AddUtilizadoresRow(gConta.codigo, "ana", "Ana")
+        Dim b As DataRow = gConta.DS.Movimentos.Select("descrição = 'B'")(0)
+        b("tipo") = tipo.ID
+        b("login") = utilizador.ID
+        frm2.ContasSalvar.PerformClick()
+        Assert.AreEqual(tipo.ID, CInt(Consulta("select ID from Tipos where nivel0 = 'Gifts'")))
+        Assert.AreEqual(utilizador.ID, CInt(Consulta("select ID from Utilizadores where login = 'ana'")))
+        Assert.AreEqual(b("ID"), CInt(Consulta("select ID from Movimentos where descrição = 'B'")))
+        Assert.AreEqual(tipo.ID & "," & utilizador.ID, Consulta("select tipo || ',' || utilizador from Movimentos where descrição = 'B'"))
+        Assert.IsNotNull(No(frm2.tvCategorias, "Gifts"))
+        Assert.AreEqual(tipo.ID, No(frm2.tvCategorias, "Gifts").Tag, "the tree holds the file's ID")
+
+        b("descrição") = "B2"
+        tipo.nivel0 = "Presents"
+        utilizador.login = "bia"
+        frm2.ContasSalvar.PerformClick()
+        Assert.AreEqual("B2", Consulta("select descrição from Movimentos where ID = " & b("ID")))
+        Assert.AreEqual("Presents", Consulta("select nivel0 from Tipos where ID = " & tipo.ID))
+        Assert.AreEqual("bia", Consulta("select login from Utilizadores where ID = " & utilizador.ID))
+        b.Delete()
+        frm2.ContasSalvar.PerformClick()
+        Assert.AreEqual(0L, Consulta("select count(*) from Movimentos where descrição like 'B%'"))
+    End Sub
+
+    <Test()> Public Sub IdsDoFicheiroQueOutraLinhaNovaTemNaoColidem()
+        ' Another account's movement holds the next ID, so the file gives each row the import adds
+        ' the ID that the next one holds in memory.
+        Consulta("insert into Movimentos (conta, descrição) values (-2, 'outra')")
+        For Each descricao As String In {"C", "D"}
+            Dim linha As DSMovimentos.MovimentosRow = gConta.DS.Movimentos.NewMovimentosRow()
+            linha.conta = gConta.codigo
+            linha.data = #2/1/2025#
+            linha.descrição = descricao
+            gConta.DS.Movimentos.AddMovimentosRow(linha)
+        Next
+        frm2.ContasSalvar.PerformClick()
+        For Each v As DataRowView In gConta.DVMovimentos
+            Assert.AreEqual(v("descrição"), Consulta("select descrição from Movimentos where ID = " & v("ID")))
+        Next
+    End Sub
+
+    <Test()> Public Sub GrelhaVoltaDeUmFiltroVazioEInsereSemTocarNasOutras()
+        InsereDois()
+        frm2.ContasSalvar.PerformClick()
+        frm2.btMore.PerformClick()
+        frm2.dtInicio.Value = #12/15/2026#
+        frm2.dtFim.Value = #12/1/2026#
+        frm2.chkDatas.Checked = True
+        Assert.AreEqual(0, gConta.DVMovimentos.Count)
+        ' A click into the empty grid gives it the focus, and nothing else.
+        Dispara(frm2.grdMovimentos, "OnEnter", EventArgs.Empty)
+        frm2.chkDatas.Checked = False
+        frm2.grdMovimentos.CurrentRowIndex = 2
+        Assert.AreEqual(2, frm2.grdMovimentos.CurrentRowIndex, "the grid takes up its rows again")
+        Preenche(#1/20/2025#, "Gamma", "7", "0", DBNull.Value, DBNull.Value)
+        frm2.gridInserirMov.PerformClick()
+        Assert.AreEqual(New Object() {"Água", "Salário", "Gamma", "Initial Balance"}, Coluna("descrição"))
+    End Sub
+
     <Test()> Public Sub MenusDeCategoriaEUtilizadorDoMovimento()
         frm2.grdMovimentos.CurrentCell = New DataGridCell(0, GRID.CATEGORIA)
         Dim casa As MenuItem = (From m As MenuItem In frm2.menuCategorias.MenuItems Where m.Text = "Home").First()
