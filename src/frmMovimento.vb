@@ -61,11 +61,17 @@ Public Class frmMovimento
             ' The far-future date makes the new row sort last in the date-sorted view, so the last
             ' table row index below addresses it until the real date is written.
             DR("data") = #12/31/9998#
+            ' Mono's DataGrid, bound while its view goes from no row to rows, stops following them.
+            If gConta.DVMovimentos.Count = 0 Then frm2.grdMovimentos.DataSource = Nothing
             gConta.DVMovimentos.Table.Rows.Add(DR)
+            If frm2.grdMovimentos.DataSource Is Nothing Then frm2.grdMovimentos.DataSource = gConta.DVMovimentos
             frm2.grdMovimentos.CurrentRowIndex = gConta.DVMovimentos.Table.Rows.Count - 1
+        Else
+            DR = gConta.DVMovimentos.Item(frm2.grdMovimentos.CurrentRowIndex).Row
         End If
 
-        With gConta.DVMovimentos.Item(frm2.grdMovimentos.CurrentRowIndex)
+        ' The values go into the row itself: the new one, or the grid's current one for an edit.
+        With DR
             .Item("data") = txtDtInicio.Value
             .Item("descrição") = txtDescricao.Text
             .Item("credito") = CDec(txtReceita.Text)
@@ -74,8 +80,8 @@ Public Class frmMovimento
             .Item("tipo") = IIf(Not cbCategorias.SelectedValue Is Nothing, cbCategorias.SelectedValue, DBNull.Value)
         End With
         'como o dataview não tem códigos, passa-se os valores manualmente do texto dos combos
-        frm2.grdMovimentos.Item(frm2.grdMovimentos.CurrentRowIndex, 2) = cbCategorias.Text
-        frm2.grdMovimentos.Item(frm2.grdMovimentos.CurrentRowIndex, 3) = cbUtilizador.Text
+        DR("Categoria") = cbCategorias.Text
+        DR("utilizador") = cbUtilizador.Text
         frm2.CalculaSaldo()
         frm2.grdMovimentos.Refresh()
 
@@ -91,9 +97,8 @@ Public Class frmMovimento
         End If
         frm2.grdMovimentos.Select(frm2.grdMovimentos.CurrentRowIndex)
 
-        ' The ID is read after the date change has re-sorted the view, from the row the grid now
-        ' points at.
-        IdModificado(gConta.DVMovimentos.Item(frm2.grdMovimentos.CurrentRowIndex).Item("ID"))
+        ' The ID is read from the row itself, which the date change may have moved in the view.
+        IdModificado(DR("ID"))
         MudarMovimentosAlterados(True)
 
 

@@ -209,11 +209,12 @@ Partial Friend Class frmMovimentos
         If filtro <> "" And filtroMovimentos <> "" Then
             filtro = "(" & filtro & ") or ID in (" & Mid(filtroMovimentos, 1, Len(filtroMovimentos) - 1) & ")"
         End If
-        ' Mono's DataGrid, bound while its view comes back from no row, shows none and keeps its
-        ' current row, so it leaves an empty view while the filter changes.
-        If dv.Count = 0 Then grdMovimentos.DataSource = Nothing
+        ' Mono's DataGrid, bound while its view comes back from no row, shows none, and after a
+        ' delete of its last row it keeps a current row past its rows and stops following them on
+        ' the next change; so it leaves the view while the filter changes.
+        grdMovimentos.DataSource = Nothing
         dv.RowFilter = filtro
-        If grdMovimentos.DataSource Is Nothing Then grdMovimentos.DataSource = dv
+        grdMovimentos.DataSource = dv
         CalculaSaldo()
     End Sub
 

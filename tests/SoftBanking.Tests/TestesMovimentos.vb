@@ -4,9 +4,17 @@
 ''' </summary>
 <TestFixture()> Public Class TestesMovimentos
 
+    ''' <summary>A fault in the movement dialog's OK, which the dialog's loop would otherwise keep.</summary>
+    Private erroNoOk As Exception
+
     <SetUp()> Public Sub Prepara()
+        erroNoOk = Nothing
         IniciaPrograma()
         CriaConta("Casa", "100")
+    End Sub
+
+    <TearDown()> Public Sub Verifica()
+        If erroNoOk IsNot Nothing Then Assert.Fail(erroNoOk.ToString())
     End Sub
 
     Private Function IdTipo(ByVal categoria As String) As Integer
@@ -20,7 +28,10 @@
         Return gConta.DS.Utilizadores(0).ID
     End Function
 
-    ''' <summary>Fills the movement dialog that the next action opens, leaves its boxes and presses OK.</summary>
+    ''' <summary>
+    ''' Fills the movement dialog that the next action opens, leaves its boxes and presses OK; a
+    ''' fault there closes the dialog and fails the test.
+    ''' </summary>
     Private Sub Preenche(ByVal data As Date, ByVal descricao As String, ByVal credito As String, ByVal debito As String, ByVal tipo As Object, ByVal utilizador As Object)
         Responde(Sub(f)
                      Dim m As frmMovimento = CType(f, frmMovimento)
@@ -31,7 +42,12 @@
                      m.cbCategorias.SelectedValue = tipo
                      m.cbUtilizador.SelectedValue = utilizador
                      m.ValidateChildren()
-                     Clica(m, "OK")
+                     Try
+                         Clica(m, "OK")
+                     Catch ex As Exception
+                         erroNoOk = ex
+                         m.Close()
+                     End Try
                  End Sub)
     End Sub
 
@@ -160,22 +176,38 @@
         Next
     End Sub
 
-    <Test()> Public Sub GrelhaVoltaDeUmFiltroVazioEInsereSemTocarNasOutras()
-        InsereDois()
+    <Test()> Public Sub InsereNumaContaSemMovimentos()
+        frm2.gridApagarMov.PerformClick()
+        frm2.ContasSalvar.PerformClick()
+        Preenche(#1/20/2025#, "Gamma", "10", "0", DBNull.Value, DBNull.Value)
+        frm2.gridInserirMov.PerformClick()
+        Assert.AreEqual(New Object() {"Gamma"}, Coluna("descrição"))
+        frm2.ContasSalvar.PerformClick()
+        Assert.AreEqual("Gamma", Consulta("select group_concat(coalesce(descrição, '')) from Movimentos"))
+    End Sub
+
+    <Test()> Public Sub GrelhaVoltaDeUmFiltroVazioDepoisDeApagarAUltimaEInsereNaLinhaNova()
+        Preenche(Today.AddDays(1), "C", "5", "0", DBNull.Value, DBNull.Value)
+        frm2.gridInserirMov.PerformClick()
+        frm2.ContasSalvar.PerformClick()
+        ' The last row goes, while the grid stands on it; the dates' filter keeps today's row.
+        ClicaCelula(frm2.grdMovimentos, 1, GRID.DATA)
+        frm2.gridApagarMov.PerformClick()
         frm2.ContasSalvar.PerformClick()
         frm2.btMore.PerformClick()
-        frm2.dtInicio.Value = #12/15/2026#
-        frm2.dtFim.Value = #12/1/2026#
         frm2.chkDatas.Checked = True
+        frm2.dtFim.Value = #1/15/2026#
         Assert.AreEqual(0, gConta.DVMovimentos.Count)
         ' A click into the empty grid gives it the focus, and nothing else.
         Dispara(frm2.grdMovimentos, "OnEnter", EventArgs.Empty)
         frm2.chkDatas.Checked = False
-        frm2.grdMovimentos.CurrentRowIndex = 2
-        Assert.AreEqual(2, frm2.grdMovimentos.CurrentRowIndex, "the grid takes up its rows again")
         Preenche(#1/20/2025#, "Gamma", "7", "0", DBNull.Value, DBNull.Value)
         frm2.gridInserirMov.PerformClick()
-        Assert.AreEqual(New Object() {"Água", "Salário", "Gamma", "Initial Balance"}, Coluna("descrição"))
+        Assert.AreEqual(New Object() {"Gamma", "Initial Balance"}, Coluna("descrição"))
+        Assert.AreEqual(New Object() {7D, 107D}, Coluna("saldo"))
+        frm2.ContasSalvar.PerformClick()
+        Assert.AreEqual("Gamma,Initial Balance", Consulta("select group_concat(coalesce(descrição, '')) from (select descrição from Movimentos order by data)"))
+        Assert.AreEqual(100D, CDec(Consulta("select credito from Movimentos where descrição = 'Initial Balance'")))
     End Sub
 
     <Test()> Public Sub MenusDeCategoriaEUtilizadorDoMovimento()
