@@ -209,9 +209,8 @@ Partial Friend Class frmMovimentos
         If filtro <> "" And filtroMovimentos <> "" Then
             filtro = "(" & filtro & ") or ID in (" & Mid(filtroMovimentos, 1, Len(filtroMovimentos) - 1) & ")"
         End If
-        ' Mono's DataGrid, bound while its view comes back from no row, shows none, and after a
-        ' delete of its last row it keeps a current row past its rows and stops following them on
-        ' the next change; so it leaves the view while the filter changes.
+        ' Mono's DataGrid, bound while its view comes back from no row, shows none; so it leaves
+        ' the view while the filter changes.
         grdMovimentos.DataSource = Nothing
         dv.RowFilter = filtro
         grdMovimentos.DataSource = dv
@@ -392,8 +391,14 @@ Partial Friend Class frmMovimentos
 
     ''' <summary>The view refuses deletes, so the grid's current movement is deleted through its row.</summary>
     Private Sub gridApagarMov_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles gridApagarMov.Click
-        If grdMovimentos.CurrentRowIndex < 0 Or gConta.DVMovimentos.Count = 0 Then Exit Sub
-        gConta.DVMovimentos(grdMovimentos.CurrentRowIndex).Row.Delete()
+        Dim linha As Integer = grdMovimentos.CurrentRowIndex
+        If linha < 0 Or gConta.DVMovimentos.Count = 0 Then Exit Sub
+        gConta.DVMovimentos(linha).Row.Delete()
+        ' After a delete of its last row Mono's DataGrid keeps a current row past its rows; so it
+        ' leaves the view and stands on the row now at that place, or on the new last row.
+        grdMovimentos.DataSource = Nothing
+        grdMovimentos.DataSource = gConta.DVMovimentos
+        If gConta.DVMovimentos.Count > 0 Then grdMovimentos.CurrentRowIndex = Math.Min(linha, gConta.DVMovimentos.Count - 1)
         CalculaSaldo()
         MudarMovimentosAlterados(True)
     End Sub

@@ -186,6 +186,21 @@
         Assert.AreEqual("Gamma", Consulta("select group_concat(coalesce(descrição, '')) from Movimentos"))
     End Sub
 
+    <Test()> Public Sub ApagaAUltimaDuasVezesEEditaALinhaOndeAGrelhaFica()
+        Preenche(Today.AddDays(1), "A", "0", "1", DBNull.Value, DBNull.Value)
+        frm2.gridInserirMov.PerformClick()
+        Preenche(Today.AddDays(2), "B", "0", "2", DBNull.Value, DBNull.Value)
+        frm2.gridInserirMov.PerformClick()
+        frm2.ContasSalvar.PerformClick()
+        ' The grid stands on B, the last row; after each delete it stands on the new last row.
+        frm2.gridApagarMov.PerformClick()
+        frm2.gridApagarMov.PerformClick()
+        Preenche(Today, "Saldo", "150", "0", DBNull.Value, DBNull.Value)
+        frm2.gridEditarMov.PerformClick()
+        frm2.ContasSalvar.PerformClick()
+        Assert.AreEqual("Saldo:150", Consulta("select group_concat(descrição || ':' || credito) from Movimentos"))
+    End Sub
+
     <Test()> Public Sub GrelhaVoltaDeUmFiltroVazioDepoisDeApagarAUltimaEInsereNaLinhaNova()
         Preenche(Today.AddDays(1), "C", "5", "0", DBNull.Value, DBNull.Value)
         frm2.gridInserirMov.PerformClick()
