@@ -92,10 +92,9 @@ Friend Class Conta
         DACategorias.SelectCommand.Parameters("conta").Value = codigo
         DACategorias.Fill(DS.Tipos)
 
-        ' Index 0 is read from the Contas table of variaveis.gConta, not from this instance's DS,
-        ' and that table must already hold a row. If it is empty this line throws after all four
-        ' fills have run, and aberta keeps its old value.
-        password = variaveis.gConta.DS.Contas(0).password
+        ' Index 0 is the row that the first fill loaded into this instance's DS. With no account of
+        ' that code this line throws after all four fills have run, and aberta keeps its old value.
+        password = DS.Contas(0).password
 
         ' aberta is set last, so it becomes True only after every fill and the password read have
         ' succeeded.

@@ -137,15 +137,19 @@ Public Class FrmVersoesAnteriores
     ''' <summary>
     ''' Accounts go in first and transactions last, so each row is inserted after the rows it refers
     ''' to. IDs are written explicitly, so the renumbering must already have removed any clashes.
+    ''' All the inserts go in one transaction: a failed one leaves none of them.
     ''' </summary>
     Private Function PreencherBDActual() As Boolean
         Dim destino As New OleDbConnection(variaveis.CriaStringLigacao(Application.StartupPath & "\" & variaveis.nomeBD, variaveis.passBD))
         Dim cmd As OleDbCommand
         Dim i As Integer
+        Dim transaccao As OleDbTransaction = Nothing
         Try
             cmd = New OleDbCommand
             cmd.Connection = destino
             destino.Open()
+            transaccao = destino.BeginTransaction()
+            cmd.Transaction = transaccao
             For Each dr As DataRow In dtContas.Rows
                 cmd.CommandText = "insert into contas(ID,banco_associado,utilizador_principal,nib,descrição,[password]) "
                 cmd.CommandText &= " values (?, ?, ?, ?, ?, ?)"
@@ -200,9 +204,10 @@ Public Class FrmVersoesAnteriores
                 cmd.Parameters.AddWithValue("categoria", dr("categoria"))
                 i = cmd.ExecuteNonQuery()
             Next
+            transaccao.Commit()
 
         Catch ex As Exception
-
+            If transaccao IsNot Nothing Then transaccao.Rollback()
             MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             Return False
         Finally

@@ -117,6 +117,13 @@ Public Class frmContas
 
     Private Sub btApagarConta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btApagarConta.Click
         If dgContas.CurrentRowIndex >= 0 Then
+            ' Remover pede a password da conta, tal como Abrir.
+            gConta.password = Me.dgContas.Item(Me.dgContas.CurrentRowIndex, campos.PASSWORD)
+            If Not gConta.password.Equals("") Then
+                Dim dlg As New frmPasswordAsk()
+                dlg.ShowDialog()
+                If Not dlg.acertou Then MsgBox(recursos.GetString("frmContas.PassErrada")) : Exit Sub
+            End If
             Dim resposta As MsgBoxResult
             resposta = MsgBox(recursos.GetString("frmContas.RemoverConta") + "'" + Trim(dgContas(dgContas.CurrentRowIndex, campos.DESCRICAO)) + "'?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton1)
 
@@ -131,29 +138,34 @@ Public Class frmContas
 
         Comando.Connection = DbLigacao
 
-        ' Abre a ligação à base de dados.
+        ' Abre a ligação à base de dados; os quatro deletes vão numa transacção, que o fecho
+        ' desfaz se um deles falhar.
         DbLigacao.Open()
+        Try
+            Comando.Transaction = DbLigacao.BeginTransaction()
 
-        ' Remove todos os movimentos, tipos e utilizadores da conta e depois apaga-a.
+            ' Remove todos os movimentos, tipos e utilizadores da conta e depois apaga-a.
 
-        ' Apaga todos os movimentos associados à conta.
-        Comando.CommandText = "delete * from Movimentos where conta = " & CStr(x)
-        Comando.ExecuteNonQuery()
+            ' Apaga todos os movimentos associados à conta.
+            Comando.CommandText = "delete * from Movimentos where conta = " & CStr(x)
+            Comando.ExecuteNonQuery()
 
-        ' Apaga todos os tipos associados à conta.
-        Comando.CommandText = "delete * from Tipos where conta = " & CStr(x)
-        Comando.ExecuteNonQuery()
+            ' Apaga todos os tipos associados à conta.
+            Comando.CommandText = "delete * from Tipos where conta = " & CStr(x)
+            Comando.ExecuteNonQuery()
 
-        ' Apaga todos os utilizadores associados à conta.
-        Comando.CommandText = "delete * from Utilizadores where conta = " & CStr(x)
-        Comando.ExecuteNonQuery()
+            ' Apaga todos os utilizadores associados à conta.
+            Comando.CommandText = "delete * from Utilizadores where conta = " & CStr(x)
+            Comando.ExecuteNonQuery()
 
-        'Depois apaga-se a conta
-        Comando.CommandText = "delete * from Contas where ID = " & CStr(x)
-        Comando.ExecuteNonQuery()
-
-        ' Fecha a ligação à base de dados.
-        DbLigacao.Close()
+            'Depois apaga-se a conta
+            Comando.CommandText = "delete * from Contas where ID = " & CStr(x)
+            Comando.ExecuteNonQuery()
+            Comando.Transaction.Commit()
+        Finally
+            ' Fecha a ligação à base de dados.
+            DbLigacao.Close()
+        End Try
 
         'Mandar Mensagem
         MsgBox(recursos.GetString("frmContas.RemoverSucesso"), MsgBoxStyle.Information)

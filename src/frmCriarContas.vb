@@ -75,27 +75,33 @@ Public Class frmCriarContas
         cmd = New OleDb.OleDbCommand
         cmd.Connection = variaveis.DbLigacao
         cmd.Connection.Open()
-        cmd.CommandText = "insert into Contas (descrição,nib,[password]) VALUES (?,'','')"
-        cmd.Parameters.AddWithValue("@descricao", Me.txtDescricao.Text)
-        cmd.ExecuteNonQuery()
-        cmd.Parameters.Clear()
-        cmd.CommandText = "select max(ID) from Contas"
-        ' The new account's ID is taken as the highest ID in Contas, so this must directly follow
-        ' the insert on the same open connection; an ID above 32767 does not fit Int16.
-        codigoconta = cmd.ExecuteScalar
+        ' The account, its templates and its opening balance go in one transaction, which the
+        ' close undoes if any of them fails.
+        Try
+            cmd.Transaction = cmd.Connection.BeginTransaction()
+            cmd.CommandText = "insert into Contas (descrição,nib,[password]) VALUES (?,'','')"
+            cmd.Parameters.AddWithValue("@descricao", Me.txtDescricao.Text)
+            cmd.ExecuteNonQuery()
+            cmd.Parameters.Clear()
+            cmd.CommandText = "select max(ID) from Contas"
+            ' The new account's ID is taken as the highest ID in Contas, so this must directly follow
+            ' the insert on the same open connection; an ID above 32767 does not fit Int16.
+            codigoconta = cmd.ExecuteScalar
 
-        ' Rows with conta = -1 are the template categories; each is copied under the new account
-        ' number.
-        cmd.CommandText = "insert into Tipos (conta,nivel0,nivel1,nivel2) select " + codigoconta.ToString() + ",nivel0,nivel1,nivel2 from Tipos where conta = -1"
-        cmd.ExecuteNonQuery()
-        ' The template users are copied the same way.
-        cmd.CommandText = "insert into Utilizadores (conta,login,nome) select " + codigoconta.ToString() + ",login,nome from Utilizadores where conta = -1"
-        cmd.ExecuteNonQuery()
-        ' The opening balance becomes the account's first movement, a credit with no type or user.
-        cmd.CommandText = "insert into Movimentos (conta,data,descrição,credito,tipo,utilizador) VALUES (" + codigoconta.ToString() + ",Date(),'Initial Balance','" + CType(Me.txtReceita.Text, Double).ToString() + "',null,null)"
-        cmd.ExecuteNonQuery()
-
-        cmd.Connection.Close()
+            ' Rows with conta = -1 are the template categories; each is copied under the new account
+            ' number.
+            cmd.CommandText = "insert into Tipos (conta,nivel0,nivel1,nivel2) select " + codigoconta.ToString() + ",nivel0,nivel1,nivel2 from Tipos where conta = -1"
+            cmd.ExecuteNonQuery()
+            ' The template users are copied the same way.
+            cmd.CommandText = "insert into Utilizadores (conta,login,nome) select " + codigoconta.ToString() + ",login,nome from Utilizadores where conta = -1"
+            cmd.ExecuteNonQuery()
+            ' The opening balance becomes the account's first movement, a credit with no type or user.
+            cmd.CommandText = "insert into Movimentos (conta,data,descrição,credito,tipo,utilizador) VALUES (" + codigoconta.ToString() + ",Date(),'Initial Balance','" + CType(Me.txtReceita.Text, Double).ToString() + "',null,null)"
+            cmd.ExecuteNonQuery()
+            cmd.Transaction.Commit()
+        Finally
+            cmd.Connection.Close()
+        End Try
         variaveis.frmConta.PreencheGrid()
 
         variaveis.gConta.codigo = codigoconta

@@ -42,7 +42,7 @@ Public Class frmExportar
     End Sub
     'Exportar em texto, com separadores
     Private Sub ExportarTexto(ByVal path As String, ByVal delimiter As Char)
-        Dim conta As Int16
+        Dim conta As Integer
         Dim sw As StreamWriter
         Dim dr As DataRowView
 
@@ -52,7 +52,11 @@ Public Class frmExportar
             sw.WriteLine(recursos.GetString("frmExportar.headers1") + CStr(delimiter) + recursos.GetString("frmExportar.headers5") + CStr(delimiter) + recursos.GetString("frmExportar.headers2") + CStr(delimiter) + recursos.GetString("frmExportar.headers3") + CStr(delimiter) + recursos.GetString("frmExportar.headers4"))
             conta = 1
             For Each dr In gConta.DVMovimentos
-                sw.WriteLine(dr("data") & delimiter & dr("descrição") & delimiter & dr("credito") & delimiter & dr("debito") & delimiter & dr("saldo"))
+                ' A description that holds the delimiter, a quote or a line break goes in quotes,
+                ' with its quotes doubled, so it stays one field.
+                Dim descricao As String = dr("descrição") & ""
+                If descricao.IndexOfAny(New Char() {delimiter, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then descricao = """" & descricao.Replace("""", """""") & """"
+                sw.WriteLine(dr("data") & delimiter & descricao & delimiter & dr("credito") & delimiter & dr("debito") & delimiter & dr("saldo"))
                 lblExportados.Text = recursos.GetString("frmExportar.lblExportados.Text") + CStr(conta) + " - " + CStr(gConta.DVMovimentos.Count)
                 ' The loop runs on the UI thread, so the label must be repainted explicitly to
                 ' show progress.
@@ -74,7 +78,7 @@ Public Class frmExportar
         Dim conn As New OleDbConnection
         Dim cmd As New OleDbCommand
         Dim dr As DataRowView
-        Dim conta As Int16
+        Dim conta As Integer
         Dim dt As DataTable
 
         Dim sProvider As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + path + ";Extended Properties=Excel 8.0"

@@ -73,7 +73,7 @@ Public Class frmImportarMovimentos
             If row("banco") IsNot DBNull.Value Then
                 ' Names are stored upper-case, so the entered name is upper-cased before
                 ' comparing.
-                If row("banco") = UCase(txtBanco.Text) Then
+                If row("banco") = UCase(Trim(txtBanco.Text)) Then
                     encontrou = True
                     Exit For
                 End If
@@ -93,10 +93,13 @@ Public Class frmImportarMovimentos
             cmd.Parameters.AddWithValue("?", CShort(cbReceita.Text))
             cmd.Parameters.AddWithValue("?", CShort(cbDespesa.Text))
             cmd.Parameters.AddWithValue("?", cbDataFormato.Text)
-            cmd.Parameters.AddWithValue("?", UCase(txtBanco.Text))
+            cmd.Parameters.AddWithValue("?", UCase(Trim(txtBanco.Text)))
             cmd.Connection.Open()
-            Resultado = cmd.ExecuteNonQuery()
-            cmd.Connection.Close()
+            Try
+                Resultado = cmd.ExecuteNonQuery()
+            Finally
+                cmd.Connection.Close()
+            End Try
         Else
             cmd.CommandText = "insert into Importacoes (banco,data,descricao,receita,despesa,formato_data) values (?,?,?,?,?,?)"
             cmd.Parameters.AddWithValue("?", UCase(Trim(txtBanco.Text)))
@@ -106,8 +109,11 @@ Public Class frmImportarMovimentos
             cmd.Parameters.AddWithValue("?", CShort(cbDespesa.Text))
             cmd.Parameters.AddWithValue("?", cbDataFormato.Text)
             cmd.Connection.Open()
-            Resultado = cmd.ExecuteNonQuery()
-            cmd.Connection.Close()
+            Try
+                Resultado = cmd.ExecuteNonQuery()
+            Finally
+                cmd.Connection.Close()
+            End Try
         End If
 
         If Resultado = 0 Then
@@ -445,9 +451,9 @@ Public Class frmImportarMovimentos
     End Sub
 
     Private Sub ImportarTudo()
-        Dim extensao As String = ficheiro.Extension
-        ' The extension test is case-sensitive. Anything other than ".xls" or ".qif", including
-        ' ".XLS", is read with the text driver.
+        ' The extension is read case-blind, so ".XLS" is a workbook too. Anything other than ".xls"
+        ' or ".qif" is read with the text driver.
+        Dim extensao As String = LCase(ficheiro.Extension)
         If extensao = ".xls" Then
             ConnectToExcel()
             Exit Sub
@@ -460,7 +466,7 @@ Public Class frmImportarMovimentos
     End Sub
 
     Private Sub ImportarEspecifico()
-        Dim extensao As String = ficheiro.Extension
+        Dim extensao As String = LCase(ficheiro.Extension)
 
         If extensao = ".xls" Then
             CarregarEspecifico(1)
@@ -679,11 +685,14 @@ Public Class frmImportarMovimentos
 
                 If CStr(w.Chars(0)) = "T" Then
                     'Verifica se é recebimento ou despesa
-                    If Val(Mid(w, 2)) >= 0 Then
-                        row(2) = Format(Math.Abs(Val(Mid(w, 2))), "Standard")
+                    ' QIF amounts use "." for decimals and may group thousands with ",", which Val
+                    ' would stop at; so the commas go first. The text keeps no group separator of its
+                    ' own, which CarregarEspecifico would not read under every culture.
+                    If Val(Replace(Mid(w, 2), ",", "")) >= 0 Then
+                        row(2) = Format(Math.Abs(Val(Replace(Mid(w, 2), ",", ""))), "0.00")
                         row(3) = 0
                     Else
-                        row(3) = Format(Math.Abs(Val(Mid(w, 2))), "Standard")
+                        row(3) = Format(Math.Abs(Val(Replace(Mid(w, 2), ",", ""))), "0.00")
                         row(2) = 0
                     End If
                 End If

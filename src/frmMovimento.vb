@@ -59,13 +59,13 @@ Public Class frmMovimento
             DR = gConta.DVMovimentos.Table.NewRow()
             DR("conta") = gConta.codigo
             ' The far-future date makes the new row sort last in the date-sorted view, so the last
-            ' table row index below addresses it until the real date is written.
+            ' view row index below addresses it until the real date is written.
             DR("data") = #12/31/9998#
             ' Mono's DataGrid, bound while its view goes from no row to rows, stops following them.
             If gConta.DVMovimentos.Count = 0 Then frm2.grdMovimentos.DataSource = Nothing
             gConta.DVMovimentos.Table.Rows.Add(DR)
             If frm2.grdMovimentos.DataSource Is Nothing Then frm2.grdMovimentos.DataSource = gConta.DVMovimentos
-            frm2.grdMovimentos.CurrentRowIndex = gConta.DVMovimentos.Table.Rows.Count - 1
+            frm2.grdMovimentos.CurrentRowIndex = gConta.DVMovimentos.Count - 1
         Else
             DR = gConta.DVMovimentos.Item(frm2.grdMovimentos.CurrentRowIndex).Row
         End If
@@ -154,11 +154,11 @@ Public Class frmMovimento
 
     Private Sub txtReceita_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtReceita.TextChanged
         If Not IsNumeric(txtReceita.Text) Then Exit Sub
-        ' When this comparison holds, the debit is set to 0; otherwise the credit is reset to "0",
-        ' which keeps the two boxes exclusive.
-        If CDec(txtReceita.Text).ToString("c") > Decimal.Zero.ToString("c") Then
+        ' A positive credit sets the debit to 0 and a negative one is reset to "0", which keeps the
+        ' two boxes exclusive; a zero, such as "0" and its decimal separator on the way to 0.5, stays.
+        If CDec(txtReceita.Text) > Decimal.Zero Then
             txtDespesa.Text = 0
-        Else
+        ElseIf CDec(txtReceita.Text) < Decimal.Zero Then
             txtReceita.Text = "0"
         End If
     End Sub
@@ -166,9 +166,9 @@ Public Class frmMovimento
 
     Private Sub txtDespesa_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDespesa.TextChanged
         If Not IsNumeric(txtDespesa.Text) Then Exit Sub
-        If CDec(txtDespesa.Text).ToString("c") > Decimal.Zero.ToString("c") Then
+        If CDec(txtDespesa.Text) > Decimal.Zero Then
             txtReceita.Text = 0
-        Else
+        ElseIf CDec(txtDespesa.Text) < Decimal.Zero Then
             txtDespesa.Text = "0"
         End If
     End Sub

@@ -534,6 +534,8 @@ Partial Friend Class frmMovimentos
         If eventSender.Text.Equals(CAT_LIMPAR) Then
             grdMovimentos(grdMovimentos.CurrentRowIndex, GRID.TIPO) = DBNull.Value
             grdMovimentos(grdMovimentos.CurrentRowIndex, GRID.categoria) = DBNull.Value
+            IdModificado(CStr(gConta.DVMovimentos.Item(grdMovimentos.CurrentRowIndex).Item("ID")))
+            MudarMovimentosAlterados(True)
             grdMovimentos.UnSelect(grdMovimentos.CurrentRowIndex)
         Else
             ' Obter o item e o seu pai de acordo com o nivel da hierarquia (solução provisória)
@@ -632,7 +634,7 @@ Partial Friend Class frmMovimentos
                 ' Nao encontrou
                 If lin Is Nothing Then
                     ' Adiciona uma linha
-                    lin = variaveis.gConta.DS.Tipos.AddTiposRow(CInt(variaveis.gConta.codigo), vet(0), vet(1), vet(2), node.FullPath)
+                    lin = variaveis.gConta.DS.Tipos.AddTiposRow(CInt(variaveis.gConta.codigo), vet(0), vet(1), vet(2), vet(0) & " | " & vet(1) & " | " & vet(2))
                 Else
                     lin.nivel0 = vet(0)
                     lin.nivel1 = vet(1)

@@ -22,6 +22,9 @@ Partial Friend Class frmMovimentos
             ' por lista derrepente pode estar vazio e assim zero
             ' e um utilizador...
             grdMovimentos.Item(grdMovimentos.CurrentRowIndex, 8) = System.DBNull.Value
+            ' The cleared row counts as changed, as a chosen user does below.
+            IdModificado(gConta.DVMovimentos.Item(grdMovimentos.CurrentRowIndex).Item("ID"))
+            MudarMovimentosAlterados(True)
             grdMovimentos.UnSelect(grdMovimentos.CurrentRowIndex)
         Else
             ' faz se a mudanca
@@ -116,8 +119,7 @@ Partial Friend Class frmMovimentos
         If Not valido Then
             With gConta.DVMovimentos
                 ' para todos os items do dataview
-                Dim i As Short
-                ' i is a Short, so a view with more than 32,767 rows overflows here.
+                Dim i As Integer
                 For i = 0 To .Count - 1
                     ' vai buscar o id do registo e adiciona uma virgula
                     lista = lista & .Item(i).Item("ID") & ","

@@ -16,7 +16,7 @@ Public Class frmPassword
             Exit Sub
         End If
 
-        If txtNewPass.Text.Equals("") Then
+        If Trim(txtNewPass.Text).Equals("") Then
             Dim Resp As MsgBoxResult = MsgBox(recursos.GetString("frmPassword.PassDesactivar"), MsgBoxStyle.YesNo)
             If Resp = MsgBoxResult.No Then Exit Sub
         End If

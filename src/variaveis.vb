@@ -365,16 +365,25 @@ Friend Module variaveis
     Public Function AbreChave(ByVal c As RegistryHive, ByVal chave As String, ByVal valor As String) As String
         Dim Temp As RegistryKey
 
-        ' The local hive is opened. A missing subkey returns an empty string.
-        Temp = RegistryKey.OpenBaseKey(c, RegistryView.Default).OpenSubKey(chave)
+        ' The local hive is opened. A missing subkey returns an empty string. Each key is closed
+        ' once read.
+        Using base As RegistryKey = RegistryKey.OpenBaseKey(c, RegistryView.Default)
+            Temp = base.OpenSubKey(chave)
+        End Using
         If Temp Is Nothing Then Return String.Empty
-        Return Temp.GetValue(valor)
+        Using Temp
+            Return Temp.GetValue(valor)
+        End Using
     End Function
     Public Sub GravaChave(ByVal c As RegistryHive, ByVal chave As String, ByVal nome As String, ByVal valor As String)
         Dim Temp As RegistryKey
 
-        Temp = RegistryKey.OpenBaseKey(c, RegistryView.Default).CreateSubKey(chave)
-        Temp.SetValue(nome, valor)
+        Using base As RegistryKey = RegistryKey.OpenBaseKey(c, RegistryView.Default)
+            Temp = base.CreateSubKey(chave)
+        End Using
+        Using Temp
+            Temp.SetValue(nome, valor)
+        End Using
     End Sub
 
     Public Function VerificaRegisto() As Boolean

@@ -22,6 +22,7 @@ Namespace Global.System.Data.OleDb
         Private mTexto As String = ""
         Friend mSqlite As Global.Mono.Data.Sqlite.SqliteConnection
         Friend mFicheiro As FicheiroJet
+        Friend mTransaccao As OleDbTransaction
 
         Public Sub New()
         End Sub
@@ -92,6 +93,7 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         Public Overrides Sub Close()
+            If mTransaccao IsNot Nothing Then mTransaccao.Rollback()
             If mFicheiro IsNot Nothing Then
                 mFicheiro.Fecha()
                 mFicheiro = Nothing
@@ -106,8 +108,10 @@ Namespace Global.System.Data.OleDb
             Throw New NotSupportedException()
         End Sub
 
+        ''' <summary>A Jet transaction is SQLite's; closing the connection before Commit undoes it.</summary>
         Protected Overrides Function BeginDbTransaction(ByVal isolationLevel As IsolationLevel) As Global.System.Data.Common.DbTransaction
-            Throw New NotSupportedException()
+            mTransaccao = New OleDbTransaction(Me, mSqlite.BeginTransaction())
+            Return mTransaccao
         End Function
 
         ''' <summary>The tables of the open database, one row each, named in TABLE_NAME.</summary>
@@ -122,6 +126,40 @@ Namespace Global.System.Data.OleDb
         Protected Overrides Function CreateDbCommand() As Global.System.Data.Common.DbCommand
             Return New OleDbCommand("", Me)
         End Function
+    End Class
+
+    Public Class OleDbTransaction
+        Inherits Global.System.Data.Common.DbTransaction
+
+        Private mLigacao As OleDbConnection
+        Friend mSqlite As Global.Mono.Data.Sqlite.SqliteTransaction
+
+        Friend Sub New(ByVal ligacao As OleDbConnection, ByVal transaccao As Global.Mono.Data.Sqlite.SqliteTransaction)
+            mLigacao = ligacao
+            mSqlite = transaccao
+        End Sub
+
+        Protected Overrides ReadOnly Property DbConnection() As Global.System.Data.Common.DbConnection
+            Get
+                Return mLigacao
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property IsolationLevel() As IsolationLevel
+            Get
+                Return mSqlite.IsolationLevel
+            End Get
+        End Property
+
+        Public Overrides Sub Commit()
+            mSqlite.Commit()
+            mLigacao.mTransaccao = Nothing
+        End Sub
+
+        Public Overrides Sub Rollback()
+            mSqlite.Rollback()
+            mLigacao.mTransaccao = Nothing
+        End Sub
     End Class
 
     Public Class OleDbParameter
@@ -375,6 +413,7 @@ Namespace Global.System.Data.OleDb
         Private mLigacao As OleDbConnection
         Private mParametros As New OleDbParameterCollection
         Private mOrigem As UpdateRowSource = UpdateRowSource.None
+        Private mTransaccao As OleDbTransaction
 
         Public Sub New()
         End Sub
@@ -425,9 +464,10 @@ Namespace Global.System.Data.OleDb
 
         Protected Overrides Property DbTransaction() As Global.System.Data.Common.DbTransaction
             Get
-                Return Nothing
+                Return mTransaccao
             End Get
             Set(ByVal value As Global.System.Data.Common.DbTransaction)
+                mTransaccao = CType(value, OleDbTransaction)
             End Set
         End Property
 
@@ -498,6 +538,7 @@ Namespace Global.System.Data.OleDb
 
         Private Function ComandoSqlite() As Global.Mono.Data.Sqlite.SqliteCommand
             Dim cmd As New Global.Mono.Data.Sqlite.SqliteCommand(TraduzSql(mTexto), mLigacao.mSqlite)
+            If mTransaccao IsNot Nothing Then cmd.Transaction = mTransaccao.mSqlite
             ' Jet binds "?" by position whatever the parameters' names; so does SQLite for "?".
             For Each p As OleDbParameter In mParametros
                 cmd.Parameters.Add(New Global.Mono.Data.Sqlite.SqliteParameter With {.Value = If(p.Value, DBNull.Value)})

@@ -102,6 +102,26 @@
                                 End Sub)
         Assert.IsTrue(IO.File.Exists(outra), "a database of another version is kept")
         Assert.AreEqual(0L, Consulta("select count(*) from Contas where ID = 60"))
+
+        ' An insert that fails on the way, here on a column that the old movements lack, leaves
+        ' none of the rows before it.
+        Dim falha As String = BaseAnterior("1.0.0", 70)
+        Using ligacao As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & falha)
+            ligacao.Open()
+            Using cmd As New Mono.Data.Sqlite.SqliteCommand("alter table Movimentos rename column saldo to antigo", ligacao)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        AoLadoDoPrograma(falha, Sub()
+                                    Dim dlg As New FrmVersoesAnteriores(IO.Path.Combine(Application.StartupPath, "database.mdb"), "lbcPass")
+                                    Responde(Sub(f) Clica(f, "Import Accounts"))
+                                    RespondeMsgBox("OK")
+                                    Responde(Sub(f) Clica(f, "Continue"))
+                                    dlg.ShowDialog()
+                                End Sub)
+        Assert.IsTrue(IO.File.Exists(falha), "the old database is kept for another try")
+        Assert.AreEqual(0L, Consulta("select count(*) from Contas where ID = 70"))
+        Assert.AreEqual(0L, Consulta("select count(*) from Utilizadores where conta = 70"))
     End Sub
 
     <Test()> Public Sub CancelarGuardaABaseSalvoSeACaixaPedeParaApagar()

@@ -49,6 +49,18 @@
         Dim conta As Object = Consulta("select ID from Contas")
         Consulta("update Contas set [password] = 'segredo' where ID = " & conta)
         frmConta.PreencheGrid()
+        ' An account loaded by another Conta, before the main one, keeps its own password.
+        Dim outra As New Conta
+        outra.codigo = conta
+        outra.Carrega()
+        Assert.AreEqual("segredo", outra.password)
+        ' Remove asks for the password as Open does: a wrong one keeps the account.
+        AbreLista(Sub(f) Clica(f, "Remove"), Sub(f)
+                                                 If TypeOf f Is frmPasswordAsk Then CType(f, frmPasswordAsk).txtPass.Text = "errada" : Clica(f, "OK") Else Clica(f, "Yes")
+                                             End Sub, Sub(f) Clica(f, "OK"), Sub(f) f.Close())
+        Assert.AreEqual(1L, Consulta("select count(*) from Contas"))
+        Assert.AreEqual(New String() {recursos.GetString("frmContas.PassErrada")}, mensagens.ToArray())
+        mensagens.Clear()
 
         Dim pede As Action(Of String) = Sub(pass)
                                             Responde(Sub(f) Clica(f, "Open"))

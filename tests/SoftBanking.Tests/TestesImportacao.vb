@@ -53,7 +53,7 @@
         Dim linha As DSMovimentos.MovimentosRow = gConta.DS.Movimentos.NewMovimentosRow()
         linha.conta = gConta.codigo
         linha.data = #3/2/2025#
-        linha.descrição = "Rent"
+        linha.descrição = "Rent, ""flat"""
         linha.credito = 0D
         linha.debito = 40D
         gConta.DS.Movimentos.AddMovimentosRow(linha)
@@ -73,14 +73,15 @@
             Assert.AreEqual("DateValue Description Credit Debit Balance", String.Join(" ", From c In folha.GetRow(0).Cells Select c.StringCellValue))
             Assert.AreEqual(2, folha.LastRowNum)
             Assert.AreEqual(#3/2/2025#, folha.GetRow(1).GetCell(0).DateCellValue)
-            Assert.AreEqual("Rent", folha.GetRow(1).GetCell(1).StringCellValue)
+            Assert.AreEqual("Rent, ""flat""", folha.GetRow(1).GetCell(1).StringCellValue)
             Assert.AreEqual(40.0, folha.GetRow(1).GetCell(3).NumericCellValue)
             Assert.AreEqual(-40.0, folha.GetRow(1).GetCell(4).NumericCellValue)
             Assert.AreEqual(60.0, folha.GetRow(2).GetCell(4).NumericCellValue)
         End Using
         Dim csv() As String = IO.File.ReadAllLines(IO.Path.Combine(pasta, "contas.csv"))
         Assert.AreEqual("DateValue,Description,Credit,Debit,Balance", csv(0))
-        Assert.AreEqual(CStr(#3/2/2025#) & ",Rent,0,40,-40", csv(1))
+        ' A description with the delimiter or a quote goes in quotes, its quotes doubled.
+        Assert.AreEqual(CStr(#3/2/2025#) & ",""Rent, """"flat"""""",0,40,-40", csv(1))
         Assert.AreEqual(3, csv.Length)
         Assert.AreEqual(CStr(Today) & vbTab & "Initial Balance" & vbTab & "100" & vbTab & "0" & vbTab & "60", IO.File.ReadAllLines(IO.Path.Combine(pasta, "contas.txt"))(2))
     End Sub
@@ -119,13 +120,28 @@
                 End Sub)
         Assert.AreEqual(New String() {"2025-03-01 Water 0/30.5", "2025-03-04 Refund 12.25/0"}, Importados())
 
-        Dim qif As String = Escreve("banco.qif", "!Type:Bank", "D04/05/2025", "T-234.50", "PShop", "^", "D04/07/2025", "T80.00", "PGift", "^")
+        ' The extension is read case-blind; amounts may group their thousands with ",".
+        Dim qif As String = Escreve("banco.QIF", "!Type:Bank", "D04/05/2025", "T-234.50", "PShop", "^", "D04/07/2025", "T80.00", "PGift", "^", "D04/09/2025", "T1,234.56", "PBonus", "^")
         Importa(Sub(w)
                     Assistente(w, qif, {"1", "2", "3", "4"}, "MM/dd/yyyy", 2)
                     w.btTerminar.PerformClick()
                 End Sub)
         Assert.Contains("2025-04-05 Shop 0/234.50", Importados())
         Assert.Contains("2025-04-07 Gift 80.00/0", Importados())
+        Assert.Contains("2025-04-09 Bonus 1234.56/0", Importados())
+
+        ' Under a culture that groups thousands otherwise, such an amount is read all the same.
+        Dim cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-PT")
+        Try
+            Importa(Sub(w)
+                        Assistente(w, qif, {"1", "2", "3", "4"}, "MM/dd/yyyy", 2)
+                        w.btTerminar.PerformClick()
+                    End Sub)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
+        Assert.Contains("2025-04-09 Bonus 1234.56/0", Importados())
     End Sub
 
     <Test()> Public Sub SoOsNovosOuOsSeleccionados()

@@ -94,6 +94,13 @@
         Assert.AreEqual("0", frmMov.txtDespesa.Text, "a credit clears the debit")
         frmMov.txtDespesa.Text = "7"
         Assert.AreEqual("0", frmMov.txtReceita.Text, "a debit clears the credit")
+        ' A credit below one is typed a key at a time, through its zero.
+        frmMov.txtReceita.Text = ""
+        For Each tecla As String In {"0", Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator, "5"}
+            frmMov.txtReceita.AppendText(tecla)
+        Next
+        Assert.AreEqual(0.5D, CDec(frmMov.txtReceita.Text))
+        Assert.AreEqual("0", frmMov.txtDespesa.Text)
         frmMov.txtDespesa.Text = "abc"
         frmMov.ValidateChildren()
         Assert.AreEqual(0D, CDec(frmMov.txtDespesa.Text))
@@ -108,6 +115,9 @@
         frm2.gridEditarMov.PerformClick()
         Assert.AreEqual(New Object() {"Salário", "Água de Fevereiro", "Initial Balance"}, Coluna("descrição"))
         Assert.AreEqual(New Object() {500D, 455D, 555D}, Coluna("saldo"))
+        ' The category's text and the changed ID follow the row that the new date moved.
+        Assert.AreEqual(New Object() {"Salary |  | ", "Home | Bills | Water", DBNull.Value}, Coluna("Categoria"))
+        Assert.AreEqual(Coluna("ID")(1) & ",", frm2.filtroMovimentos)
 
         ' The Delete key deletes the grid's current movement.
         frm2.grdMovimentos.CurrentRowIndex = 0
@@ -243,10 +253,13 @@
         Assert.AreEqual(IdTipo("Home | Bills | Water"), CInt(Consulta("select tipo from Movimentos")))
         Assert.AreEqual(IdDono(), CInt(Consulta("select utilizador from Movimentos")))
 
-        ' The last item of each menu clears the cell.
+        ' The last item of each menu clears the cell, which then waits for Save.
         frm2.menuCategorias.MenuItems(frm2.menuCategorias.MenuItems.Count - 1).PerformClick()
+        Assert.IsTrue(frm2.Text.EndsWith("*"))
+        frm2.ContasSalvar.PerformClick()
         frm2.grdMovimentos.CurrentCell = New DataGridCell(0, GRID.UTILIZADOR)
         frm2.menuUtilizadores.MenuItems(1).PerformClick()
+        Assert.IsTrue(frm2.Text.EndsWith("*"))
         frm2.ContasSalvar.PerformClick()
         Assert.AreEqual(DBNull.Value, Consulta("select tipo from Movimentos"))
         Assert.AreEqual(DBNull.Value, Consulta("select utilizador from Movimentos"))
