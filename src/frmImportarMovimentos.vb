@@ -688,11 +688,12 @@ Public Class frmImportarMovimentos
                     ' QIF amounts use "." for decimals and may group thousands with ",", which Val
                     ' would stop at; so the commas go first. The text keeps no group separator of its
                     ' own, which CarregarEspecifico would not read under every culture.
-                    If Val(Replace(Mid(w, 2), ",", "")) >= 0 Then
-                        row(2) = Format(Math.Abs(Val(Replace(Mid(w, 2), ",", ""))), "0.00")
+                    Dim montante As Double = Val(Replace(Mid(w, 2), ",", ""))
+                    If montante >= 0 Then
+                        row(2) = Format(Math.Abs(montante), "0.00")
                         row(3) = 0
                     Else
-                        row(3) = Format(Math.Abs(Val(Replace(Mid(w, 2), ",", ""))), "0.00")
+                        row(3) = Format(Math.Abs(montante), "0.00")
                         row(2) = 0
                     End If
                 End If
