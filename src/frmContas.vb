@@ -109,7 +109,7 @@ Public Class frmContas
             gConta.Carrega()
 
             ' Activa a janela principal da conta.
-            frm2.AbrirConta()
+            frmPrincipal.AbrirConta()
 
             Me.Close()
         End If

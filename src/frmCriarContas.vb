@@ -109,7 +109,7 @@ Public Class frmCriarContas
 
         Me.Close()
         variaveis.frmConta.Close()
-        variaveis.frm2.AbrirConta()
+        variaveis.frmPrincipal.AbrirConta()
 
     End Sub
 

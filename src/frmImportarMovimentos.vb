@@ -143,7 +143,7 @@ Public Class frmImportarMovimentos
 
 
     Private Sub btTerminar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btTerminar.Click
-        frm2.CalculaSaldo()
+        frmPrincipal.CalculaSaldo()
         Me.Close()
     End Sub
 
@@ -250,7 +250,7 @@ Public Class frmImportarMovimentos
         End If
 
         'activar a conta
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
         If cbTipo.SelectedIndex = 0 Then
             If Not VerificaDataSuperior() Then Exit Function
         End If

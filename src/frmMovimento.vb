@@ -32,7 +32,7 @@ Public Class frmMovimento
         Else
             ' Edit mode reads the row at the grid's current index, so that row must be the
             ' selected movement before the form loads.
-            With gConta.DVMovimentos.Item(frm2.grdMovimentos.CurrentRowIndex)
+            With gConta.DVMovimentos.Item(frmPrincipal.grdMovimentos.CurrentRowIndex)
                 txtDtInicio.Value = .Item("data")
                 txtDescricao.Text = .Item("descrição")
                 ' Currency text matches what the Validating handler produces, and CDec reads it
@@ -49,9 +49,9 @@ Public Class frmMovimento
         Dim DR As DataRow
         If Me.Text = recursos.GetString("frmMovimento.TextAdd") Then
             'garantir q todas as linhas de movimentos são visiveis quando se insere uma nova
-            frm2.chkDatas.Checked = False
-            frm2.chkCategorias.Checked = False
-            frm2.chkUtilizadores.Checked = False
+            frmPrincipal.chkDatas.Checked = False
+            frmPrincipal.chkCategorias.Checked = False
+            frmPrincipal.chkUtilizadores.Checked = False
 
             ' The sort by date is required for the placeholder date below to place the new row
             ' last.
@@ -62,12 +62,12 @@ Public Class frmMovimento
             ' view row index below addresses it until the real date is written.
             DR("data") = #12/31/9998#
             ' Mono's DataGrid, bound while its view goes from no row to rows, stops following them.
-            If gConta.DVMovimentos.Count = 0 Then frm2.grdMovimentos.DataSource = Nothing
+            If gConta.DVMovimentos.Count = 0 Then frmPrincipal.grdMovimentos.DataSource = Nothing
             gConta.DVMovimentos.Table.Rows.Add(DR)
-            If frm2.grdMovimentos.DataSource Is Nothing Then frm2.grdMovimentos.DataSource = gConta.DVMovimentos
-            frm2.grdMovimentos.CurrentRowIndex = gConta.DVMovimentos.Count - 1
+            If frmPrincipal.grdMovimentos.DataSource Is Nothing Then frmPrincipal.grdMovimentos.DataSource = gConta.DVMovimentos
+            frmPrincipal.grdMovimentos.CurrentRowIndex = gConta.DVMovimentos.Count - 1
         Else
-            DR = gConta.DVMovimentos.Item(frm2.grdMovimentos.CurrentRowIndex).Row
+            DR = gConta.DVMovimentos.Item(frmPrincipal.grdMovimentos.CurrentRowIndex).Row
         End If
 
         ' The values go into the row itself: the new one, or the grid's current one for an edit.
@@ -82,20 +82,20 @@ Public Class frmMovimento
         'como o dataview não tem códigos, passa-se os valores manualmente do texto dos combos
         DR("Categoria") = cbCategorias.Text
         DR("utilizador") = cbUtilizador.Text
-        frm2.CalculaSaldo()
-        frm2.grdMovimentos.Refresh()
+        frmPrincipal.CalculaSaldo()
+        frmPrincipal.grdMovimentos.Refresh()
 
         If gConta.DVMovimentos.Count > 1 Then
-            If frm2.grdMovimentos.CurrentRowIndex > 0 Then
-                frm2.grdMovimentos.CurrentRowIndex -= 1
+            If frmPrincipal.grdMovimentos.CurrentRowIndex > 0 Then
+                frmPrincipal.grdMovimentos.CurrentRowIndex -= 1
                 'isto é para selecionar na grelha a linha onde está o focus, pois apesar de estar selecionada isso não a identifica a 100%
-                frm2.grdMovimentos.CurrentRowIndex += 1
+                frmPrincipal.grdMovimentos.CurrentRowIndex += 1
             Else
-                frm2.grdMovimentos.CurrentRowIndex += 1
-                frm2.grdMovimentos.CurrentRowIndex -= 1
+                frmPrincipal.grdMovimentos.CurrentRowIndex += 1
+                frmPrincipal.grdMovimentos.CurrentRowIndex -= 1
             End If
         End If
-        frm2.grdMovimentos.Select(frm2.grdMovimentos.CurrentRowIndex)
+        frmPrincipal.grdMovimentos.Select(frmPrincipal.grdMovimentos.CurrentRowIndex)
 
         ' The ID is read from the row itself, which the date change may have moved in the view.
         IdModificado(DR("ID"))

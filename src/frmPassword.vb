@@ -26,7 +26,7 @@ Public Class frmPassword
         gConta.DS.Contas(0).password = gConta.password
 
         'Salva contas
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
 
         MsgBox(recursos.GetString("frmPassword.PassAlterada"), MsgBoxStyle.OKOnly Or MsgBoxStyle.MsgBoxRight)
 

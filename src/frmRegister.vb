@@ -54,9 +54,9 @@ Public Class frmRegister
             Case 0
                 SaveSetting("SoftBanking", "HKEY_LOCAL_MACHINE\Software\", "SerialNumber", Me.txtNumeroSerie.Text)
                 numeroSerie = Me.txtNumeroSerie.Text
-                frm2.AjudaComprar.Visible = False
-                frm2.ajudaRegistar.Visible = False
-                frm2.ajudaSep.Visible = False
+                frmPrincipal.AjudaComprar.Visible = False
+                frmPrincipal.ajudaRegistar.Visible = False
+                frmPrincipal.ajudaSep.Visible = False
                 MsgBox(recursos.GetString("frmRegister.SoftwareRegistado1") & vbCrLf & recursos.GetString("frmRegister.SoftwareRegistado2"))
                 Me.Close()
         End Select

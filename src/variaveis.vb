@@ -13,8 +13,8 @@ Friend Module variaveis
 
     Public movimentosAlterados As Boolean
     Public gConta As Conta
-    Public frm As FrmSobre
-    Public frm2 As frmMovimentos
+    Public frmSplash As FrmSobre
+    Public frmPrincipal As frmMovimentos
     Public frmMov As frmMovimento
     Public frmCategoria As frmCategorias
     Public frmUtilizador As frmUtilizadores
@@ -33,21 +33,21 @@ Friend Module variaveis
     ''' </summary>
     Public Sub Main()
         MudaLingua(New Globalization.CultureInfo(linguaCompilacao))
-        frm = New FrmSobre
+        frmSplash = New FrmSobre
         VerificaRegisto()
-        frm.Show()
-        frm.txtEstado.Text = recursos.GetString("FrmSobre.txtEstadoInicializa")
+        frmSplash.Show()
+        frmSplash.txtEstado.Text = recursos.GetString("FrmSobre.txtEstadoInicializa")
         ' The message loop is not running yet, so Refresh forces the splash status text to paint
         ' before the next slow step.
-        frm.Refresh()
+        frmSplash.Refresh()
         ' The connection string has to be set here, before diasValidos opens DbLigacao.
         InicializaComponentes()
         If Not valido Then
             'shareware expirado
             If Not diasValidos() Then
                 Dim frmBuy As New frmRegisterBuy
-                frm.Close()
-                frm = Nothing
+                frmSplash.Close()
+                frmSplash = Nothing
                 frmBuy.Show()
                 ' When the trial has run out, the buy form becomes the only message loop and none
                 ' of the main windows are created.
@@ -57,28 +57,28 @@ Friend Module variaveis
         End If
 
         VerificaVersoes()
-        frm.txtEstado.Text = recursos.GetString("FrmSobre.txtEstadoSeleccionaDados")
-        frm.Refresh()
+        frmSplash.txtEstado.Text = recursos.GetString("FrmSobre.txtEstadoSeleccionaDados")
+        frmSplash.Refresh()
         ' The main windows are created before AplicaOpcoes and the tree loaders run, because those
-        ' read frm2, frmCategoria and frmUtilizador.
+        ' read frmPrincipal, frmCategoria and frmUtilizador.
         gConta = New Conta
-        frm2 = New frmMovimentos
+        frmPrincipal = New frmMovimentos
         frmMov = New frmMovimento
         frmCategoria = New frmCategorias
         frmUtilizador = New frmUtilizadores
         frmConta = New frmContas
-        frm.txtEstado.Text = recursos.GetString("FrmSobre.txtEstadoOpcoesUtilizadores")
-        frm.Refresh()
+        frmSplash.txtEstado.Text = recursos.GetString("FrmSobre.txtEstadoOpcoesUtilizadores")
+        frmSplash.Refresh()
         AplicaOpcoes()
         frmMov.Inicializa()
         frmConta.PreencheGrid()
-        frm.txtEstado.Text = recursos.GetString("FrmSobre.txtEstadoOpcoesTerminado")
-        frm.Refresh()
-        frm.Close()
-        frm2.frmEstadoFechado()
-        frm2.Show()
-        frm2.ContasAbrir.PerformClick()
-        frm = Nothing
+        frmSplash.txtEstado.Text = recursos.GetString("FrmSobre.txtEstadoOpcoesTerminado")
+        frmSplash.Refresh()
+        frmSplash.Close()
+        frmPrincipal.frmEstadoFechado()
+        frmPrincipal.Show()
+        frmPrincipal.ContasAbrir.PerformClick()
+        frmSplash = Nothing
         ' Run without a form keeps the application alive after the splash closes, until
         ' Application.Exit is called.
         Application.Run()
@@ -93,7 +93,7 @@ Friend Module variaveis
         tvTemp.Nodes.Clear()
         tiposTemp.AcceptChanges()
 
-        tvTemp.ImageList = frm2.ilBotoes
+        tvTemp.ImageList = frmPrincipal.ilBotoes
         tvTemp.ImageIndex = 5
         tvTemp.SelectedImageIndex = 5
 
@@ -160,14 +160,14 @@ Friend Module variaveis
     Public Sub CategoriasRefresh()
         ' Each tree gets its own copy, so AcceptChanges on the copy leaves pending changes in
         ' gConta.DS untouched.
-        frm2.CriaMenuCategorias(gConta.DS.Tipos.Copy())
-        CarregarTreeView(frm2.tvCategorias, gConta.DS.Tipos.Copy())
+        frmPrincipal.CriaMenuCategorias(gConta.DS.Tipos.Copy())
+        CarregarTreeView(frmPrincipal.tvCategorias, gConta.DS.Tipos.Copy())
         CarregarTreeView(frmCategoria.tvCategorias, gConta.DS.Tipos.Copy())
         frmCategoria.CriaQuery()
 
     End Sub
     Public Sub CarregaUtilizadores(ByRef tvTemp As Windows.Forms.TreeView, ByVal utilTemp As DSMovimentos.UtilizadoresDataTable)
-        tvTemp.ImageList = frm2.ilBotoes
+        tvTemp.ImageList = frmPrincipal.ilBotoes
         tvTemp.ImageIndex = 6
         tvTemp.SelectedImageIndex = 6
         tvTemp.Nodes.Clear()
@@ -187,8 +187,8 @@ Friend Module variaveis
         End If
     End Sub
     Public Sub UtilizadoresRefresh()
-        frm2.CriaMenuUtilizadores(gConta.DS.Utilizadores.Copy())
-        CarregaUtilizadores(frm2.tvUtilizadores, gConta.DS.Utilizadores.Copy())
+        frmPrincipal.CriaMenuUtilizadores(gConta.DS.Utilizadores.Copy())
+        CarregaUtilizadores(frmPrincipal.tvUtilizadores, gConta.DS.Utilizadores.Copy())
         CarregaUtilizadores(frmUtilizador.tvUtilizadores, gConta.DS.Utilizadores.Copy())
         frmUtilizador.CriaQuery()
     End Sub
@@ -353,9 +353,9 @@ Friend Module variaveis
             ' Only the value 1 maximizes the window; any other value or a missing key leaves it
             ' normal.
             If Val(tempo) = 1 Then
-                frm2.WindowState = FormWindowState.Maximized
+                frmPrincipal.WindowState = FormWindowState.Maximized
             Else
-                frm2.WindowState = FormWindowState.Normal
+                frmPrincipal.WindowState = FormWindowState.Normal
             End If
         Catch
         End Try
@@ -434,14 +434,14 @@ Friend Module variaveis
     End Enum
     Public Sub IdModificado(ByVal id As String)
         ' Every id is followed by a comma, so the filter list always ends with one.
-        frm2.filtroMovimentos = frm2.filtroMovimentos & id & ","
+        frmPrincipal.filtroMovimentos = frmPrincipal.filtroMovimentos & id & ","
     End Sub
     Public Sub MudarMovimentosAlterados(ByVal estado As Boolean)
         movimentosAlterados = estado
         ' Any asterisk is removed first, so the unsaved-changes marker never doubles.
-        frm2.Text = Replace(frm2.Text, "*", "")
+        frmPrincipal.Text = Replace(frmPrincipal.Text, "*", "")
         If estado Then
-            frm2.Text = frm2.Text & "*"
+            frmPrincipal.Text = frmPrincipal.Text & "*"
         End If
     End Sub
 

@@ -33,7 +33,7 @@ Module Ambiente
         mensagens.Clear()
         variaveis.VerificaRegisto()
         variaveis.gConta = New Conta
-        variaveis.frm2 = New frmMovimentos
+        variaveis.frmPrincipal = New frmMovimentos
         variaveis.frmMov = New frmMovimento
         variaveis.frmCategoria = New frmCategorias
         variaveis.frmUtilizador = New frmUtilizadores
@@ -41,8 +41,8 @@ Module Ambiente
         variaveis.AplicaOpcoes()
         variaveis.frmMov.Inicializa()
         variaveis.frmConta.PreencheGrid()
-        variaveis.frm2.frmEstadoFechado()
-        variaveis.frm2.Show()
+        variaveis.frmPrincipal.frmEstadoFechado()
+        variaveis.frmPrincipal.Show()
     End Sub
 
     ''' <summary>One value read from the test's database.</summary>
@@ -109,12 +109,12 @@ Module Ambiente
     ''' </summary>
     Public Sub Arranca(Optional ByVal lista As Action(Of Form, Boolean) = Nothing)
         Responde(Sub(f)
-                     If lista IsNot Nothing Then lista(f, frm2.Visible)
+                     If lista IsNot Nothing Then lista(f, frmPrincipal.Visible)
                      f.Close()
                      Dim fecho As New Timer With {.Interval = 100}
                      AddHandler fecho.Tick, Sub()
                                                 fecho.Stop()
-                                                frm2.Close()
+                                                frmPrincipal.Close()
                                             End Sub
                      fecho.Start()
                  End Sub)
@@ -149,7 +149,7 @@ Module Ambiente
             RespondeMsgBox("OK")
             Responde(Sub(f) Clica(f, "Cancel"))
         End If
-        frm2.ContasNova.PerformClick()
+        frmPrincipal.ContasNova.PerformClick()
     End Sub
 
     ''' <summary>Opens the accounts list from the menu; each answer acts on it or on what it opens.</summary>
@@ -157,7 +157,7 @@ Module Ambiente
         For Each acao As Action(Of Form) In acoes
             Responde(acao)
         Next
-        frm2.ContasAbrir.PerformClick()
+        frmPrincipal.ContasAbrir.PerformClick()
     End Sub
 
     ''' <summary>

@@ -141,9 +141,9 @@
     End Sub
 
     <Test()> Public Sub AjudaIndiceEPaginaAbremOVisor()
-        frm2.ajudaAjuda.PerformClick()
-        frm2.AjudaIndice.PerformClick()
-        frm2.AjudaHomePage.PerformClick()
+        frmPrincipal.ajudaAjuda.PerformClick()
+        frmPrincipal.AjudaIndice.PerformClick()
+        frmPrincipal.AjudaHomePage.PerformClick()
         Dim pagina As String = IO.Path.Combine(Application.StartupPath, "SoftBanking.htm")
         CollectionAssert.AreEquivalent(New String() {pagina, pagina & "#index", "http://www.jalrorex.net/softbanking"}, Lancados(3))
     End Sub
@@ -155,21 +155,21 @@
                      textos = sobre.lblNome.Text & "|" & sobre.lblVersao.Text & "|" & sobre.lblLingua.Text & "|" & sobre.lblSerie.Text
                      f.Close()
                  End Sub)
-        frm2.AjudaSobre.PerformClick()
+        frmPrincipal.AjudaSobre.PerformClick()
         Assert.AreEqual("SoftBanking|Version 2.0.0|Language: " & lingua & "|Freeware", textos)
     End Sub
 
     <Test()> Public Sub AnunciosMudamComOTempoEOCliqueAbreALigacao()
         Dim campo As Reflection.FieldInfo = GetType(frmMovimentos).GetField("urlAnuncios", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        campo.SetValue(frm2, IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "anuncios", "anuncios.xml"))
+        campo.SetValue(frmPrincipal, IO.Path.Combine(TestContext.CurrentContext.TestDirectory, "anuncios", "anuncios.xml"))
         Dim cores As New Collections.Generic.List(Of Color)
         For i As Integer = 1 To 3
-            Dispara(frm2.timerAnuncios, "OnTick", EventArgs.Empty)
-            cores.Add(CType(frm2.pbLogotipo.Image, Bitmap).GetPixel(1, 1))
+            Dispara(frmPrincipal.timerAnuncios, "OnTick", EventArgs.Empty)
+            cores.Add(CType(frmPrincipal.pbLogotipo.Image, Bitmap).GetPixel(1, 1))
         Next
         Assert.AreNotEqual(cores(0), cores(1), "the next ad shows")
         Assert.AreEqual(cores(0), cores(2), "after the last ad the first comes again")
-        Dispara(frm2.pbLogotipo, "OnClick", EventArgs.Empty)
+        Dispara(frmPrincipal.pbLogotipo, "OnClick", EventArgs.Empty)
         Assert.AreEqual(New String() {"http://localhost/softbanking/anuncio1"}, Lancados(1))
     End Sub
 
@@ -184,22 +184,22 @@
         serie("")
         serie("ABCD-EFGH-IJKL-MNOP")
         Responde(Sub(f) Clica(f, "Cancel"))
-        frm2.ajudaRegistar.PerformClick()
+        frmPrincipal.ajudaRegistar.PerformClick()
         RespondeMsgBox("OK")
-        frm2.AjudaComprar.PerformClick()
+        frmPrincipal.AjudaComprar.PerformClick()
         Assert.AreEqual(New String() {recursos.GetString("frmRegister.PedeSerial"), recursos.GetString("esell-25003"), recursos.GetString("esell-25005")}, mensagens.ToArray())
         Assert.AreEqual(recursos.GetString("strFreeware"), numeroSerie)
-        Assert.IsTrue(frm2.AjudaComprar.Visible And frm2.ajudaRegistar.Visible)
+        Assert.IsTrue(frmPrincipal.AjudaComprar.Visible And frmPrincipal.ajudaRegistar.Visible)
     End Sub
 
     <Test()> Public Sub CompraPagaSoPorUmTesteGuardaASerieEEscondeOsMenus()
         ESELLERATECONTROL350Lib.eSeller.Pago = True
         Try
             RespondeMsgBox("OK")
-            frm2.AjudaComprar.PerformClick()
+            frmPrincipal.AjudaComprar.PerformClick()
             Assert.AreEqual(19, numeroSerie.Length)
             Assert.AreEqual(numeroSerie, GetSetting("SoftBanking", "HKEY_LOCAL_MACHINE\Software\", "SerialNumber", ""))
-            Assert.IsFalse(frm2.AjudaComprar.Visible Or frm2.ajudaRegistar.Visible Or frm2.ajudaSep.Visible)
+            Assert.IsFalse(frmPrincipal.AjudaComprar.Visible Or frmPrincipal.ajudaRegistar.Visible Or frmPrincipal.ajudaSep.Visible)
         Finally
             ESELLERATECONTROL350Lib.eSeller.Pago = False
             DeleteSetting("SoftBanking")

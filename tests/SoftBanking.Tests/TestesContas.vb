@@ -24,8 +24,8 @@
         End Try
         Assert.IsInstanceOf(Of frmContas)(lista)
         Assert.IsTrue(principalVisivel)
-        Assert.IsNull(variaveis.frm, "the splash is closed")
-        Assert.IsFalse(frm2.ContasSalvar.Enabled, "no account is open yet")
+        Assert.IsNull(variaveis.frmSplash, "the splash is closed")
+        Assert.IsFalse(frmPrincipal.ContasSalvar.Enabled, "no account is open yet")
     End Sub
 
     <Test()> Public Sub CriaContaComSaldoInicialEModelos_DescricaoVaziaRecusada()
@@ -39,13 +39,13 @@
         Assert.AreEqual(6L, Consulta("select count(*) from Tipos where conta = " & conta))
         Assert.AreEqual("owner", Consulta("select login from Utilizadores where conta = " & conta))
         Assert.IsTrue(gConta.aberta)
-        Assert.AreEqual(Format(250D, "c"), frm2.txtSaldo.Text)
-        Assert.AreEqual(strCaption & " - Casa", frm2.Text)
+        Assert.AreEqual(Format(250D, "c"), frmPrincipal.txtSaldo.Text)
+        Assert.AreEqual(strCaption & " - Casa", frmPrincipal.Text)
     End Sub
 
     <Test()> Public Sub ContaComPasswordPedeAERecusaAErrada()
         CriaConta("Casa", "0")
-        frm2.ContasFechar.PerformClick()
+        frmPrincipal.ContasFechar.PerformClick()
         Dim conta As Object = Consulta("select ID from Contas")
         Consulta("update Contas set [password] = 'segredo' where ID = " & conta)
         frmConta.PreencheGrid()
@@ -72,7 +72,7 @@
         pede("errada")
         RespondeMsgBox("OK")
         pede("segredo")
-        frm2.ContasAbrir.PerformClick()
+        frmPrincipal.ContasAbrir.PerformClick()
         Assert.AreEqual(New String() {recursos.GetString("frmContas.PassErrada")}, mensagens.ToArray())
         Assert.IsTrue(gConta.aberta)
         Assert.AreEqual("segredo", gConta.password)
@@ -81,7 +81,7 @@
     <Test()> Public Sub ApagaContaComMovimentosCategoriasEUtilizadores()
         CriaConta("Velha", "5")
         CriaConta("Nova", "7")
-        frm2.ContasFechar.PerformClick()
+        frmPrincipal.ContasFechar.PerformClick()
         Dim velha As Object = Consulta("select ID from Contas where descrição = 'Velha'")
         AbreLista(Sub(f) Clica(f, "Remove"), Sub(f) Clica(f, "Yes"), Sub(f) Clica(f, "OK"), Sub(f) f.Close())
         For Each tabela As String In {"Movimentos", "Tipos", "Utilizadores"}
@@ -95,12 +95,12 @@
         CriaConta("Primeira", "1")
         CriaConta("Segunda", "2")
         CriaConta("Terceira", "3")
-        frm2.ContasFechar.PerformClick()
+        frmPrincipal.ContasFechar.PerformClick()
         AbreLista(Sub(f)
                       ClicaCelula(frmConta.dgContas, 1, frmContas.campos.DESCRICAO)
                       Clica(f, "Open")
                   End Sub)
-        Assert.AreEqual(strCaption & " - Segunda", frm2.Text)
+        Assert.AreEqual(strCaption & " - Segunda", frmPrincipal.Text)
         Assert.AreEqual(New Object() {2D}, (From v As DataRowView In gConta.DVMovimentos Select v("credito")).ToArray())
 
         Dim enter As Message = Message.Create(IntPtr.Zero, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)
@@ -114,7 +114,7 @@
                                                                           If f.Visible Then f.Close()
                                                                       End Sub)
         Assert.AreEqual("Primeira,Segunda", Consulta("select group_concat(descrição) from Contas"))
-        Assert.AreEqual(strCaption & " - Segunda", frm2.Text, "Enter opens the row")
+        Assert.AreEqual(strCaption & " - Segunda", frmPrincipal.Text, "Enter opens the row")
     End Sub
 
     <Test()> Public Sub GuardaFechaEReabreAConta()
@@ -131,24 +131,24 @@
         nova.credito = 0D
         gConta.DS.Movimentos.AddMovimentosRow(nova)
         MudarMovimentosAlterados(True)
-        Assert.IsTrue(frm2.Text.EndsWith("*"))
+        Assert.IsTrue(frmPrincipal.Text.EndsWith("*"))
 
-        frm2.ContasSalvar.PerformClick()
-        Assert.IsFalse(frm2.Text.EndsWith("*"))
-        frm2.ContasFechar.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
+        Assert.IsFalse(frmPrincipal.Text.EndsWith("*"))
+        frmPrincipal.ContasFechar.PerformClick()
         Assert.IsFalse(gConta.aberta)
         Assert.AreEqual(0, gConta.DS.Movimentos.Count)
-        Assert.IsFalse(frm2.ContasSalvar.Enabled)
+        Assert.IsFalse(frmPrincipal.ContasSalvar.Enabled)
 
         AbreLista(Sub(f) Clica(f, "Open"))
         Assert.IsTrue(gConta.aberta)
         Assert.AreEqual(120D, CDec(Consulta("select credito from Movimentos where descrição = 'Saldo inicial'")))
         Assert.AreEqual(New String() {"Renda", "Saldo inicial"}, (From v As DataRowView In gConta.DVMovimentos Select CStr(v("descrição"))).ToArray())
-        Assert.AreEqual(Format(80D, "c"), frm2.txtSaldo.Text)
+        Assert.AreEqual(Format(80D, "c"), frmPrincipal.txtSaldo.Text)
 
         ' The new movement's ID in memory is the one in the file, so a second change reaches it.
         gConta.DVMovimentos(0).Row("descrição") = "Renda de Março"
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
         Assert.AreEqual(1L, Consulta("select count(*) from Movimentos where descrição = 'Renda de Março'"))
     End Sub
 
@@ -158,18 +158,18 @@
                          CType(f, frmOpcoesAvancadas).chkMaximizada.Checked = True
                          Clica(f, "OK")
                      End Sub)
-            frm2.opcoesAvancadas.PerformClick()
+            frmPrincipal.opcoesAvancadas.PerformClick()
             ' A new start reads it before the main window shows.
-            frm2 = New frmMovimentos
+            frmPrincipal = New frmMovimentos
             AplicaOpcoes()
-            Assert.AreEqual(FormWindowState.Maximized, frm2.WindowState)
+            Assert.AreEqual(FormWindowState.Maximized, frmPrincipal.WindowState)
             Responde(Sub(f)
                          Assert.IsTrue(CType(f, frmOpcoesAvancadas).chkMaximizada.Checked)
                          CType(f, frmOpcoesAvancadas).chkMaximizada.Checked = False
                          Clica(f, "OK")
                      End Sub)
-            frm2.opcoesAvancadas.PerformClick()
-            Assert.AreEqual(FormWindowState.Normal, frm2.WindowState)
+            frmPrincipal.opcoesAvancadas.PerformClick()
+            Assert.AreEqual(FormWindowState.Normal, frmPrincipal.WindowState)
         Finally
             GravaChave(Microsoft.Win32.RegistryHive.CurrentUser, "Software\JalroRex\SoftBanking\Preferences", "Maximize", "0")
         End Try

@@ -17,7 +17,7 @@
     End Function
 
     <Test()> Public Sub ArvoreDeCategoriasTemTresNiveisEIdSoNasFolhas()
-        Dim arvore As TreeView = frm2.tvCategorias
+        Dim arvore As TreeView = frmPrincipal.tvCategorias
         Assert.AreEqual(New String() {"Food", "Home", "Salary", "Transport"}, (From n As TreeNode In arvore.Nodes Select n.Text).ToArray())
         Assert.AreEqual("", CStr(No(arvore, "Home").Tag))
         Assert.AreEqual("", CStr(No(arvore, "Home/Bills").Tag))
@@ -81,10 +81,10 @@
                      Assert.IsFalse(frmUtilizador.tvUtilizadores.Nodes(1).Checked)
                      Clica(f, "OK")
                  End Sub)
-        frm2.btMore.PerformClick()
-        frm2.btUtilizadores.PerformClick()
+        frmPrincipal.btMore.PerformClick()
+        frmPrincipal.btUtilizadores.PerformClick()
         Assert.AreEqual(filtro, frmUtilizador.Devolve())
-        Assert.IsTrue(frm2.chkUtilizadores.Checked)
+        Assert.IsTrue(frmPrincipal.chkUtilizadores.Checked)
         Assert.AreEqual(filtro, gConta.DVMovimentos.RowFilter)
 
         frmUtilizador.tvUtilizadores.Nodes(0).Checked = False
@@ -105,12 +105,12 @@
             gConta.DS.Movimentos.AddMovimentosRow(linha)
             comida = linha
         Next
-        frm2.Filtra(gConta.DVMovimentos)
+        frmPrincipal.Filtra(gConta.DVMovimentos)
         Assert.AreEqual("", gConta.DVMovimentos.RowFilter)
-        Assert.AreEqual("3", frm2.txtMovimentos.Text)
+        Assert.AreEqual("3", frmPrincipal.txtMovimentos.Text)
         ' In date order: 50 on 5 January, then -30 on 10 January, then the opening 100 today.
         Assert.AreEqual(New Decimal() {50D, 20D, 120D}, (From v As DataRowView In gConta.DVMovimentos Select CDec(v("saldo"))).ToArray())
-        Assert.AreEqual(Format(120D, "c"), frm2.txtSaldo.Text)
+        Assert.AreEqual(Format(120D, "c"), frmPrincipal.txtSaldo.Text)
 
         ' The dialog opens on a filter of Water alone, and OK ticks the box and filters.
         For Each n As TreeNode In frmCategoria.tvCategorias.Nodes
@@ -119,16 +119,16 @@
         No(frmCategoria.tvCategorias, "Home/Bills/Water").Checked = True
         frmCategoria.CriaQuery()
         Responde(Sub(f) Clica(f, "OK"))
-        frm2.btMore.PerformClick()
-        frm2.btCategorias.PerformClick()
-        Assert.IsTrue(frm2.chkCategorias.Checked)
+        frmPrincipal.btMore.PerformClick()
+        frmPrincipal.btCategorias.PerformClick()
+        Assert.IsTrue(frmPrincipal.chkCategorias.Checked)
         Assert.AreEqual("(tipo in (" & agua & ") or tipo is null)", gConta.DVMovimentos.RowFilter)
         Assert.AreEqual(New Decimal() {-30D, 70D}, (From v As DataRowView In gConta.DVMovimentos Select CDec(v("saldo"))).ToArray())
-        Assert.AreEqual("2", frm2.txtMovimentos.Text)
+        Assert.AreEqual("2", frmPrincipal.txtMovimentos.Text)
 
         ' A movement changed since the last save stays in sight.
         IdModificado(CStr(comida("ID")))
-        frm2.Filtra(gConta.DVMovimentos)
-        Assert.AreEqual("3", frm2.txtMovimentos.Text)
+        frmPrincipal.Filtra(gConta.DVMovimentos)
+        Assert.AreEqual("3", frmPrincipal.txtMovimentos.Text)
     End Sub
 End Class

@@ -23,7 +23,7 @@
         For Each botao As String In botoesMsgBox
             RespondeMsgBox(botao)
         Next
-        Dispara(frm2.tbPrincipal, "OnButtonClick", New ToolBarButtonClickEventArgs(frm2.tbImportarMovimentos))
+        Dispara(frmPrincipal.tbPrincipal, "OnButtonClick", New ToolBarButtonClickEventArgs(frmPrincipal.tbImportarMovimentos))
     End Sub
 
     Private Sub Frente(ByVal w As frmImportarMovimentos)
@@ -57,8 +57,8 @@
         linha.credito = 0D
         linha.debito = 40D
         gConta.DS.Movimentos.AddMovimentosRow(linha)
-        frm2.CalculaSaldo()
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.CalculaSaldo()
+        frmPrincipal.ContasSalvar.PerformClick()
 
         Dim dlg As New frmExportar
         dlg.Show()
@@ -93,9 +93,9 @@
                     w.btTerminar.PerformClick()
                 End Sub)
         Assert.AreEqual(New String() {"2025-01-05 Rent 0/500", "2025-01-10 Salary, January 1500/0"}, Importados())
-        Assert.IsTrue(frm2.Text.EndsWith("*"), "unsaved until Save")
-        Assert.AreEqual("3", frm2.txtMovimentos.Text)
-        frm2.ContasSalvar.PerformClick()
+        Assert.IsTrue(frmPrincipal.Text.EndsWith("*"), "unsaved until Save")
+        Assert.AreEqual("3", frmPrincipal.txtMovimentos.Text)
+        frmPrincipal.ContasSalvar.PerformClick()
         Assert.AreEqual(3L, Consulta("select count(*) from Movimentos"))
     End Sub
 
@@ -153,7 +153,7 @@
                 End Sub)
         Assert.AreEqual(New String() {"2099-01-01 Future 7/0", "2099-02-01 Later 8/0"}, Importados())
 
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
         ' Now no row is newer: the wizard says so and stays on its last step.
         Importa(Sub(w)
                     Assistente(w, csv, {"1", "2", "3", "4"}, "yyyy-MM-dd", 0)

@@ -53,9 +53,9 @@
 
     Private Sub InsereDois()
         Preenche(#1/10/2025#, "Salário", "500", "0", IdTipo("Salary |  | "), IdDono())
-        frm2.gridInserirMov.PerformClick()
+        frmPrincipal.gridInserirMov.PerformClick()
         Preenche(#1/5/2025#, "Água", "0", "30", IdTipo("Home | Bills | Water"), DBNull.Value)
-        frm2.gridInserirMov.PerformClick()
+        frmPrincipal.gridInserirMov.PerformClick()
     End Sub
 
     Private Function Coluna(ByVal nome As String) As Object()
@@ -63,7 +63,7 @@
     End Function
 
     Private Sub Separador(ByVal botao As ToolBarButton)
-        Dispara(frm2.tbOpcoes, "OnButtonClick", New ToolBarButtonClickEventArgs(botao))
+        Dispara(frmPrincipal.tbOpcoes, "OnButtonClick", New ToolBarButtonClickEventArgs(botao))
     End Sub
 
     Private Sub Seleciona(ByVal no As TreeNode)
@@ -76,15 +76,15 @@
         Assert.AreEqual(New Object() {"Água", "Salário", "Initial Balance"}, Coluna("descrição"))
         Assert.AreEqual(New Object() {-30D, 470D, 570D}, Coluna("saldo"))
         Assert.AreEqual(New Object() {"Home | Bills | Water", "Salary |  | ", DBNull.Value}, Coluna("Categoria"))
-        Assert.AreEqual("3", frm2.txtMovimentos.Text)
-        Assert.AreEqual(Format(570D, "c"), frm2.txtSaldo.Text)
-        Assert.IsTrue(frm2.Text.EndsWith("*"))
+        Assert.AreEqual("3", frmPrincipal.txtMovimentos.Text)
+        Assert.AreEqual(Format(570D, "c"), frmPrincipal.txtSaldo.Text)
+        Assert.IsTrue(frmPrincipal.Text.EndsWith("*"))
 
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
         Assert.AreEqual(IdDono(), CInt(Consulta("select utilizador from Movimentos where descrição = 'Salário'")))
         Assert.AreEqual(IdTipo("Home | Bills | Water"), CInt(Consulta("select tipo from Movimentos where descrição = 'Água'")))
         Assert.AreEqual(30D, CDec(Consulta("select debito from Movimentos where descrição = 'Água'")))
-        Assert.IsFalse(frm2.Text.EndsWith("*"))
+        Assert.IsFalse(frmPrincipal.Text.EndsWith("*"))
     End Sub
 
     <Test()> Public Sub ValoresDoMovimentoExclusivosENaoNumericoFicaZero()
@@ -109,25 +109,25 @@
 
     <Test()> Public Sub EditaEApagaMovimentos()
         InsereDois()
-        frm2.ContasSalvar.PerformClick()
-        frm2.grdMovimentos.CurrentRowIndex = 0
+        frmPrincipal.ContasSalvar.PerformClick()
+        frmPrincipal.grdMovimentos.CurrentRowIndex = 0
         Preenche(#2/1/2025#, "Água de Fevereiro", "0", "45", IdTipo("Home | Bills | Water"), DBNull.Value)
-        frm2.gridEditarMov.PerformClick()
+        frmPrincipal.gridEditarMov.PerformClick()
         Assert.AreEqual(New Object() {"Salário", "Água de Fevereiro", "Initial Balance"}, Coluna("descrição"))
         Assert.AreEqual(New Object() {500D, 455D, 555D}, Coluna("saldo"))
         ' The category's text and the changed ID follow the row that the new date moved.
         Assert.AreEqual(New Object() {"Salary |  | ", "Home | Bills | Water", DBNull.Value}, Coluna("Categoria"))
-        Assert.AreEqual(Coluna("ID")(1) & ",", frm2.filtroMovimentos)
+        Assert.AreEqual(Coluna("ID")(1) & ",", frmPrincipal.filtroMovimentos)
 
         ' The Delete key deletes the grid's current movement.
-        frm2.grdMovimentos.CurrentRowIndex = 0
-        Dispara(frm2.grdMovimentos, "OnKeyDown", New KeyEventArgs(Keys.Delete))
+        frmPrincipal.grdMovimentos.CurrentRowIndex = 0
+        Dispara(frmPrincipal.grdMovimentos, "OnKeyDown", New KeyEventArgs(Keys.Delete))
         Assert.AreEqual(New Object() {"Água de Fevereiro", "Initial Balance"}, Coluna("descrição"))
         ' An insert after an unsaved delete fills the new row, not another.
         Preenche(#3/1/2025#, "Luz", "0", "20", DBNull.Value, DBNull.Value)
-        frm2.gridInserirMov.PerformClick()
+        frmPrincipal.gridInserirMov.PerformClick()
         Assert.AreEqual(New Object() {"Água de Fevereiro", "Luz", "Initial Balance"}, Coluna("descrição"))
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
         Assert.AreEqual(1L, Consulta("select count(*) from Movimentos where descrição = 'Luz'"))
         Assert.AreEqual(0L, Consulta("select count(*) from Movimentos where descrição = 'Salário'"))
         Assert.AreEqual(#2/1/2025#, CDate(Consulta("select data from Movimentos where descrição = 'Água de Fevereiro'")).Date)
@@ -137,10 +137,10 @@
     <Test()> Public Sub LinhasNovasTomamOsIdsDoFicheiroEUmaMudancaSeguinteChegaLa()
         ' An insert and a delete before the save spend an ID that the file does not give.
         Preenche(#1/10/2025#, "A", "5", "0", DBNull.Value, DBNull.Value)
-        frm2.gridInserirMov.PerformClick()
-        frm2.gridApagarMov.PerformClick()
+        frmPrincipal.gridInserirMov.PerformClick()
+        frmPrincipal.gridApagarMov.PerformClick()
         Preenche(#1/11/2025#, "B", "7", "0", DBNull.Value, DBNull.Value)
-        frm2.gridInserirMov.PerformClick()
+        frmPrincipal.gridInserirMov.PerformClick()
         ' The category and the user of the highest ID go, new ones come, and B refers to them.
         gConta.DS.Tipos(gConta.DS.Tipos.Count - 1).Delete()
         gConta.DS.Utilizadores(0).Delete()
@@ -149,23 +149,23 @@
         Dim b As DataRow = gConta.DS.Movimentos.Select("descrição = 'B'")(0)
         b("tipo") = tipo.ID
         b("login") = utilizador.ID
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
         Assert.AreEqual(tipo.ID, CInt(Consulta("select ID from Tipos where nivel0 = 'Gifts'")))
         Assert.AreEqual(utilizador.ID, CInt(Consulta("select ID from Utilizadores where login = 'ana'")))
         Assert.AreEqual(b("ID"), CInt(Consulta("select ID from Movimentos where descrição = 'B'")))
         Assert.AreEqual(tipo.ID & "," & utilizador.ID, Consulta("select tipo || ',' || utilizador from Movimentos where descrição = 'B'"))
-        Assert.IsNotNull(No(frm2.tvCategorias, "Gifts"))
-        Assert.AreEqual(tipo.ID, No(frm2.tvCategorias, "Gifts").Tag, "the tree holds the file's ID")
+        Assert.IsNotNull(No(frmPrincipal.tvCategorias, "Gifts"))
+        Assert.AreEqual(tipo.ID, No(frmPrincipal.tvCategorias, "Gifts").Tag, "the tree holds the file's ID")
 
         b("descrição") = "B2"
         tipo.nivel0 = "Presents"
         utilizador.login = "bia"
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
         Assert.AreEqual("B2", Consulta("select descrição from Movimentos where ID = " & b("ID")))
         Assert.AreEqual("Presents", Consulta("select nivel0 from Tipos where ID = " & tipo.ID))
         Assert.AreEqual("bia", Consulta("select login from Utilizadores where ID = " & utilizador.ID))
         b.Delete()
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
         Assert.AreEqual(0L, Consulta("select count(*) from Movimentos where descrição like 'B%'"))
     End Sub
 
@@ -180,211 +180,211 @@
             linha.descrição = descricao
             gConta.DS.Movimentos.AddMovimentosRow(linha)
         Next
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
         For Each v As DataRowView In gConta.DVMovimentos
             Assert.AreEqual(v("descrição"), Consulta("select descrição from Movimentos where ID = " & v("ID")))
         Next
     End Sub
 
     <Test()> Public Sub InsereNumaContaSemMovimentos()
-        frm2.gridApagarMov.PerformClick()
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.gridApagarMov.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
         Preenche(#1/20/2025#, "Gamma", "10", "0", DBNull.Value, DBNull.Value)
-        frm2.gridInserirMov.PerformClick()
+        frmPrincipal.gridInserirMov.PerformClick()
         Assert.AreEqual(New Object() {"Gamma"}, Coluna("descrição"))
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
         Assert.AreEqual("Gamma", Consulta("select group_concat(coalesce(descrição, '')) from Movimentos"))
     End Sub
 
     <Test()> Public Sub ApagaAUltimaDuasVezesEEditaALinhaOndeAGrelhaFica()
         Preenche(Today.AddDays(1), "A", "0", "1", DBNull.Value, DBNull.Value)
-        frm2.gridInserirMov.PerformClick()
+        frmPrincipal.gridInserirMov.PerformClick()
         Preenche(Today.AddDays(2), "B", "0", "2", DBNull.Value, DBNull.Value)
-        frm2.gridInserirMov.PerformClick()
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.gridInserirMov.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
         ' The grid stands on B, the last row; after each delete it stands on the new last row.
-        frm2.gridApagarMov.PerformClick()
-        frm2.gridApagarMov.PerformClick()
+        frmPrincipal.gridApagarMov.PerformClick()
+        frmPrincipal.gridApagarMov.PerformClick()
         Preenche(Today, "Saldo", "150", "0", DBNull.Value, DBNull.Value)
-        frm2.gridEditarMov.PerformClick()
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.gridEditarMov.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
         Assert.AreEqual("Saldo:150", Consulta("select group_concat(descrição || ':' || credito) from Movimentos"))
     End Sub
 
     <Test()> Public Sub GrelhaVoltaDeUmFiltroVazioDepoisDeApagarAUltimaEInsereNaLinhaNova()
         Preenche(Today.AddDays(1), "C", "5", "0", DBNull.Value, DBNull.Value)
-        frm2.gridInserirMov.PerformClick()
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.gridInserirMov.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
         ' The last row goes, while the grid stands on it; the dates' filter keeps today's row.
-        ClicaCelula(frm2.grdMovimentos, 1, GRID.DATA)
-        frm2.gridApagarMov.PerformClick()
-        frm2.ContasSalvar.PerformClick()
-        frm2.btMore.PerformClick()
-        frm2.chkDatas.Checked = True
-        frm2.dtFim.Value = #1/15/2026#
+        ClicaCelula(frmPrincipal.grdMovimentos, 1, GRID.DATA)
+        frmPrincipal.gridApagarMov.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
+        frmPrincipal.btMore.PerformClick()
+        frmPrincipal.chkDatas.Checked = True
+        frmPrincipal.dtFim.Value = #1/15/2026#
         Assert.AreEqual(0, gConta.DVMovimentos.Count)
         ' A click into the empty grid gives it the focus, and nothing else.
-        Dispara(frm2.grdMovimentos, "OnEnter", EventArgs.Empty)
-        frm2.chkDatas.Checked = False
+        Dispara(frmPrincipal.grdMovimentos, "OnEnter", EventArgs.Empty)
+        frmPrincipal.chkDatas.Checked = False
         Preenche(#1/20/2025#, "Gamma", "7", "0", DBNull.Value, DBNull.Value)
-        frm2.gridInserirMov.PerformClick()
+        frmPrincipal.gridInserirMov.PerformClick()
         Assert.AreEqual(New Object() {"Gamma", "Initial Balance"}, Coluna("descrição"))
         Assert.AreEqual(New Object() {7D, 107D}, Coluna("saldo"))
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
         Assert.AreEqual("Gamma,Initial Balance", Consulta("select group_concat(coalesce(descrição, '')) from (select descrição from Movimentos order by data)"))
         Assert.AreEqual(100D, CDec(Consulta("select credito from Movimentos where descrição = 'Initial Balance'")))
     End Sub
 
     <Test()> Public Sub MenusDeCategoriaEUtilizadorDoMovimento()
-        frm2.grdMovimentos.CurrentCell = New DataGridCell(0, GRID.CATEGORIA)
-        Dim casa As MenuItem = (From m As MenuItem In frm2.menuCategorias.MenuItems Where m.Text = "Home").First()
+        frmPrincipal.grdMovimentos.CurrentCell = New DataGridCell(0, GRID.CATEGORIA)
+        Dim casa As MenuItem = (From m As MenuItem In frmPrincipal.menuCategorias.MenuItems Where m.Text = "Home").First()
         Dim agua As MenuItem = (From m As MenuItem In casa.MenuItems(0).MenuItems Where m.Text = "Water").First()
         agua.PerformClick()
-        Dispara(frm2.menuCategorias, "OnPopup", EventArgs.Empty)
+        Dispara(frmPrincipal.menuCategorias, "OnPopup", EventArgs.Empty)
         Assert.IsTrue(agua.Checked)
         Assert.IsFalse(casa.MenuItems(1).Checked, "Rent is not ticked")
-        Assert.AreEqual("Home | Bills | Water", frm2.grdMovimentos(0, GRID.CATEGORIA))
+        Assert.AreEqual("Home | Bills | Water", frmPrincipal.grdMovimentos(0, GRID.CATEGORIA))
 
-        frm2.grdMovimentos.CurrentCell = New DataGridCell(0, GRID.UTILIZADOR)
-        frm2.menuUtilizadores.MenuItems(0).PerformClick()
-        Dispara(frm2.menuUtilizadores, "OnPopup", EventArgs.Empty)
-        Assert.IsTrue(frm2.menuUtilizadores.MenuItems(0).Checked)
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.grdMovimentos.CurrentCell = New DataGridCell(0, GRID.UTILIZADOR)
+        frmPrincipal.menuUtilizadores.MenuItems(0).PerformClick()
+        Dispara(frmPrincipal.menuUtilizadores, "OnPopup", EventArgs.Empty)
+        Assert.IsTrue(frmPrincipal.menuUtilizadores.MenuItems(0).Checked)
+        frmPrincipal.ContasSalvar.PerformClick()
         Assert.AreEqual(IdTipo("Home | Bills | Water"), CInt(Consulta("select tipo from Movimentos")))
         Assert.AreEqual(IdDono(), CInt(Consulta("select utilizador from Movimentos")))
 
         ' The last item of each menu clears the cell, which then waits for Save.
-        frm2.menuCategorias.MenuItems(frm2.menuCategorias.MenuItems.Count - 1).PerformClick()
-        Assert.IsTrue(frm2.Text.EndsWith("*"))
-        frm2.ContasSalvar.PerformClick()
-        frm2.grdMovimentos.CurrentCell = New DataGridCell(0, GRID.UTILIZADOR)
-        frm2.menuUtilizadores.MenuItems(1).PerformClick()
-        Assert.IsTrue(frm2.Text.EndsWith("*"))
-        frm2.ContasSalvar.PerformClick()
+        frmPrincipal.menuCategorias.MenuItems(frmPrincipal.menuCategorias.MenuItems.Count - 1).PerformClick()
+        Assert.IsTrue(frmPrincipal.Text.EndsWith("*"))
+        frmPrincipal.ContasSalvar.PerformClick()
+        frmPrincipal.grdMovimentos.CurrentCell = New DataGridCell(0, GRID.UTILIZADOR)
+        frmPrincipal.menuUtilizadores.MenuItems(1).PerformClick()
+        Assert.IsTrue(frmPrincipal.Text.EndsWith("*"))
+        frmPrincipal.ContasSalvar.PerformClick()
         Assert.AreEqual(DBNull.Value, Consulta("select tipo from Movimentos"))
         Assert.AreEqual(DBNull.Value, Consulta("select utilizador from Movimentos"))
     End Sub
 
     <Test()> Public Sub FiltraPorDatasCategoriasEUtilizadores()
         InsereDois()
-        frm2.ContasSalvar.PerformClick()
-        frm2.btMore.PerformClick()
-        frm2.dtInicio.Value = #1/1/2025#
-        frm2.dtFim.Value = #1/7/2025#
-        frm2.chkDatas.Checked = True
+        frmPrincipal.ContasSalvar.PerformClick()
+        frmPrincipal.btMore.PerformClick()
+        frmPrincipal.dtInicio.Value = #1/1/2025#
+        frmPrincipal.dtFim.Value = #1/7/2025#
+        frmPrincipal.chkDatas.Checked = True
         Assert.AreEqual(New Object() {"Água"}, Coluna("descrição"))
-        frm2.dtFim.Value = #1/31/2025#
+        frmPrincipal.dtFim.Value = #1/31/2025#
         Assert.AreEqual(New Object() {"Água", "Salário"}, Coluna("descrição"))
-        Assert.AreEqual(Format(470D, "c"), frm2.txtSaldo.Text)
-        frm2.chkDatas.Checked = False
-        Assert.AreEqual("3", frm2.txtMovimentos.Text)
+        Assert.AreEqual(Format(470D, "c"), frmPrincipal.txtSaldo.Text)
+        frmPrincipal.chkDatas.Checked = False
+        Assert.AreEqual("3", frmPrincipal.txtMovimentos.Text)
 
         For Each n As TreeNode In frmCategoria.tvCategorias.Nodes
             n.Checked = n.Text = "Salary"
         Next
         frmCategoria.CriaQuery()
-        frm2.chkCategorias.Checked = True
+        frmPrincipal.chkCategorias.Checked = True
         Assert.AreEqual(New Object() {"Salário", "Initial Balance"}, Coluna("descrição"))
-        frm2.chkCategorias.Checked = False
-        Assert.AreEqual("3", frm2.txtMovimentos.Text)
+        frmPrincipal.chkCategorias.Checked = False
+        Assert.AreEqual("3", frmPrincipal.txtMovimentos.Text)
 
         frmUtilizador.tvUtilizadores.Nodes(0).Checked = False
         frmUtilizador.CriaQuery()
-        frm2.chkUtilizadores.Checked = True
+        frmPrincipal.chkUtilizadores.Checked = True
         Assert.AreEqual(New Object() {"Água", "Initial Balance"}, Coluna("descrição"))
-        frm2.chkUtilizadores.Checked = False
-        Assert.AreEqual("3", frm2.txtMovimentos.Text)
+        frmPrincipal.chkUtilizadores.Checked = False
+        Assert.AreEqual("3", frmPrincipal.txtMovimentos.Text)
     End Sub
 
     <Test()> Public Sub ArvoreDeCategoriasTresNiveisSemBarraGuardaECancela()
         InsereDois()
-        frm2.ContasSalvar.PerformClick()
-        Dim arvore As TreeView = frm2.tvCategorias
-        Separador(frm2.tbCategorias)
-        frm2.btCatModificar.PerformClick()
+        frmPrincipal.ContasSalvar.PerformClick()
+        Dim arvore As TreeView = frmPrincipal.tvCategorias
+        Separador(frmPrincipal.tbCategorias)
+        frmPrincipal.btCatModificar.PerformClick()
 
         ' A third level takes no child.
         Seleciona(No(arvore, "Home/Bills/Water"))
         RespondeMsgBox("OK")
-        frm2.menuEditaCatIns.PerformClick()
+        frmPrincipal.menuEditaCatIns.PerformClick()
         ' "|" is refused, and the new node goes.
         Seleciona(No(arvore, "Transport"))
         RespondeMsgBox("OK")
-        frm2.menuEditaCatIns.PerformClick()
+        frmPrincipal.menuEditaCatIns.PerformClick()
         Edita(No(arvore, "Transport/"), "Bus|Train")
         Assert.AreEqual(New String() {recursos.GetString("frmMovimentos.NaoPodeAdicionarCat"), recursos.GetString("frmMovimentos.CaracterNaoPermitido")}, mensagens.ToArray())
         Assert.AreEqual(1, No(arvore, "Transport").Nodes.Count)
 
-        frm2.menuEditaCatIns.PerformClick()
+        frmPrincipal.menuEditaCatIns.PerformClick()
         Edita(No(arvore, "Transport/"), "Bus")
         Seleciona(No(arvore, "Home/Rent"))
-        frm2.menuEditaCatEdit.PerformClick()
+        frmPrincipal.menuEditaCatEdit.PerformClick()
         Edita(arvore.SelectedNode, "Mortgage")
         Seleciona(No(arvore, "Home/Bills/Water"))
         RespondeMsgBox("Yes")
-        frm2.menuEditaCatApagar.PerformClick()
-        frm2.btCatAceitar.PerformClick()
+        frmPrincipal.menuEditaCatApagar.PerformClick()
+        frmPrincipal.btCatAceitar.PerformClick()
 
         Dim conta As Integer = gConta.codigo
         Assert.AreEqual(1L, Consulta("select count(*) from Tipos where conta = " & conta & " and nivel0 = 'Transport' and nivel1 = 'Bus'"))
         Assert.AreEqual(1L, Consulta("select count(*) from Tipos where conta = " & conta & " and nivel1 = 'Mortgage'"))
         Assert.AreEqual(0L, Consulta("select count(*) from Tipos where conta = " & conta & " and nivel2 = 'Water'"))
         Assert.AreEqual(DBNull.Value, Consulta("select tipo from Movimentos where descrição = 'Água'"), "the movement loses the removed category")
-        Assert.IsNotNull(No(frm2.tvCategorias, "Transport/Bus"))
+        Assert.IsNotNull(No(frmPrincipal.tvCategorias, "Transport/Bus"))
 
         ' Cancel brings back the tree as saved.
-        frm2.btCatModificar.PerformClick()
+        frmPrincipal.btCatModificar.PerformClick()
         Seleciona(No(arvore, "Transport/Fuel"))
-        frm2.menuEditaCatEdit.PerformClick()
+        frmPrincipal.menuEditaCatEdit.PerformClick()
         Edita(arvore.SelectedNode, "Diesel")
-        frm2.btCatCancelar.PerformClick()
-        Assert.IsNotNull(No(frm2.tvCategorias, "Transport/Fuel"))
-        Assert.IsNull(No(frm2.tvCategorias, "Transport/Diesel"))
+        frmPrincipal.btCatCancelar.PerformClick()
+        Assert.IsNotNull(No(frmPrincipal.tvCategorias, "Transport/Fuel"))
+        Assert.IsNull(No(frmPrincipal.tvCategorias, "Transport/Diesel"))
     End Sub
 
     <Test()> Public Sub UtilizadoresAcrescentaMudaRemoveMenosOUltimo()
-        Dim arvore As TreeView = frm2.tvUtilizadores
-        Separador(frm2.tbUtilizadores)
-        frm2.btUtModificar.PerformClick()
-        frm2.menuEditaUtilIns.PerformClick()
+        Dim arvore As TreeView = frmPrincipal.tvUtilizadores
+        Separador(frmPrincipal.tbUtilizadores)
+        frmPrincipal.btUtModificar.PerformClick()
+        frmPrincipal.menuEditaUtilIns.PerformClick()
         Edita(No(arvore, ""), "ana")
         Seleciona(No(arvore, "owner"))
-        frm2.menuEditaUtilEdit.PerformClick()
+        frmPrincipal.menuEditaUtilEdit.PerformClick()
         Edita(arvore.SelectedNode, "dono")
-        frm2.btUtAceitar.PerformClick()
+        frmPrincipal.btUtAceitar.PerformClick()
         Dim conta As Integer = gConta.codigo
         Assert.AreEqual("ana,dono", Consulta("select group_concat(login) from (select login from Utilizadores where conta = " & conta & " order by login)"))
 
-        frm2.btUtModificar.PerformClick()
+        frmPrincipal.btUtModificar.PerformClick()
         Seleciona(No(arvore, "ana"))
         RespondeMsgBox("Yes")
-        frm2.menuEditaUtilApagar.PerformClick()
+        frmPrincipal.menuEditaUtilApagar.PerformClick()
         Seleciona(No(arvore, "dono"))
         RespondeMsgBox("OK")
-        frm2.menuEditaUtilApagar.PerformClick()
-        frm2.btUtAceitar.PerformClick()
+        frmPrincipal.menuEditaUtilApagar.PerformClick()
+        frmPrincipal.btUtAceitar.PerformClick()
         Assert.AreEqual(recursos.GetString("frmMovimentos.UtilizadorObrigatorio"), mensagens(1))
         Assert.AreEqual("dono", Consulta("select group_concat(login) from Utilizadores where conta = " & conta))
     End Sub
 
     <Test()> Public Sub DadosDaContaAceitaRecusaVaziaECancela()
-        Separador(frm2.tbGeral)
-        frm2.btDgModificar.PerformClick()
-        frm2.txtDescricao.Text = "Casa nova"
-        frm2.txtNib.Text = "0035 0001"
-        frm2.ValidateChildren()
-        frm2.btDgAceitar.PerformClick()
+        Separador(frmPrincipal.tbGeral)
+        frmPrincipal.btDgModificar.PerformClick()
+        frmPrincipal.txtDescricao.Text = "Casa nova"
+        frmPrincipal.txtNib.Text = "0035 0001"
+        frmPrincipal.ValidateChildren()
+        frmPrincipal.btDgAceitar.PerformClick()
         Assert.AreEqual("Casa nova", Consulta("select descrição from Contas"))
         Assert.AreEqual("0035 0001", Consulta("select nib from Contas"))
 
-        frm2.btDgModificar.PerformClick()
-        frm2.txtDescricao.Text = ""
-        frm2.ValidateChildren()
+        frmPrincipal.btDgModificar.PerformClick()
+        frmPrincipal.txtDescricao.Text = ""
+        frmPrincipal.ValidateChildren()
         RespondeMsgBox("OK")
-        frm2.btDgAceitar.PerformClick()
+        frmPrincipal.btDgAceitar.PerformClick()
         Assert.AreEqual(New String() {recursos.GetString("frmMovimentos.DescricaoContaObrigatorio")}, mensagens.ToArray())
-        frm2.btDgCancelar.PerformClick()
-        Assert.AreEqual("Casa nova", frm2.txtDescricao.Text)
+        frmPrincipal.btDgCancelar.PerformClick()
+        Assert.AreEqual("Casa nova", frmPrincipal.txtDescricao.Text)
         Assert.AreEqual("Casa nova", Consulta("select descrição from Contas"))
     End Sub
 
@@ -402,13 +402,13 @@
         RespondeMsgBox("OK")
         pede("", "abc", "abc")
         RespondeMsgBox("OK")
-        frm2.opcoesAlterarPass.PerformClick()
+        frmPrincipal.opcoesAlterarPass.PerformClick()
         Assert.AreEqual("abc", Consulta("select [password] from Contas"))
 
         pede("errada", "x", "x")
         RespondeMsgBox("OK")
         Responde(Sub(f) Clica(f, "Cancel"))
-        frm2.opcoesAlterarPass.PerformClick()
+        frmPrincipal.opcoesAlterarPass.PerformClick()
         Assert.AreEqual(New String() {recursos.GetString("frmPassword.PassConfirmacaoErrada"), recursos.GetString("frmPassword.PassAlterada"), recursos.GetString("frmPassword.PassActualErrada")}, mensagens.ToArray())
         Assert.AreEqual("abc", Consulta("select [password] from Contas"))
 
