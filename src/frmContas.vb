@@ -133,7 +133,7 @@ Public Class frmContas
         End If
     End Sub
 
-    Private Sub ApagarConta(ByVal x As Short)
+    Private Sub ApagarConta(ByVal codigo As Short)
         Dim Comando As New OleDb.OleDbCommand
 
         Comando.Connection = DbLigacao
@@ -147,19 +147,19 @@ Public Class frmContas
             ' Remove todos os movimentos, tipos e utilizadores da conta e depois apaga-a.
 
             ' Apaga todos os movimentos associados à conta.
-            Comando.CommandText = "delete * from Movimentos where conta = " & CStr(x)
+            Comando.CommandText = "delete * from Movimentos where conta = " & CStr(codigo)
             Comando.ExecuteNonQuery()
 
             ' Apaga todos os tipos associados à conta.
-            Comando.CommandText = "delete * from Tipos where conta = " & CStr(x)
+            Comando.CommandText = "delete * from Tipos where conta = " & CStr(codigo)
             Comando.ExecuteNonQuery()
 
             ' Apaga todos os utilizadores associados à conta.
-            Comando.CommandText = "delete * from Utilizadores where conta = " & CStr(x)
+            Comando.CommandText = "delete * from Utilizadores where conta = " & CStr(codigo)
             Comando.ExecuteNonQuery()
 
             'Depois apaga-se a conta
-            Comando.CommandText = "delete * from Contas where ID = " & CStr(x)
+            Comando.CommandText = "delete * from Contas where ID = " & CStr(codigo)
             Comando.ExecuteNonQuery()
             Comando.Transaction.Commit()
         Finally

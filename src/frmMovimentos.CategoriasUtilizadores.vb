@@ -372,7 +372,7 @@ Partial Friend Class frmMovimentos
 #End Region
     ' The filter boxes answer CheckedChanged: Mono raises CheckStateChanged on a click only, not when
     ' code sets Checked (as frmMovimento does before an insert).
-    Private Sub chkDatas_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkDatas.CheckedChanged
+    Private Sub chkDatas_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkDatas.CheckedChanged
         If chkDatas.CheckState = CheckState.Checked Then
             ' RowFilter date literals between # signs are read in month-day-year order, whatever
             ' the UI culture. A movement keeps the time it was entered, so the end is the next day.
@@ -400,7 +400,7 @@ Partial Friend Class frmMovimentos
         End If
     End Sub
 
-    Private Sub chkUtilizadores_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkUtilizadores.CheckedChanged
+    Private Sub chkUtilizadores_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkUtilizadores.CheckedChanged
         If chkUtilizadores.CheckState = CheckState.Checked Then
             ' The string is only re-read when the box is ticked. Unticking keeps the last value.
             filtroUtilizadores = frmUtilizador.Devolve()
@@ -480,15 +480,15 @@ Partial Friend Class frmMovimentos
 
 
 #Region "MenuUtilizadores"
-    Public Sub CriaMenuUtilizadores(ByVal tiposTemp As DSMovimentos.UtilizadoresDataTable)
+    Public Sub CriaMenuUtilizadores(ByVal utilTemp As DSMovimentos.UtilizadoresDataTable)
         ' Apaga todos os itens de menu
         menuUtilizadores.MenuItems.Clear()
         ' AcceptChanges is run on the caller's table. It commits pending edits and drops Deleted
         ' rows, so Item(i) only reaches live rows. The Short index limits this to 32,767 rows.
-        tiposTemp.AcceptChanges()
-        For i As Short = 0 To tiposTemp.count - 1
+        utilTemp.AcceptChanges()
+        For i As Short = 0 To utilTemp.count - 1
             ' Cria um item e adiciona-o ao menu 
-            Dim item As MenuItem = menuUtilizadores.MenuItems.Add(tiposTemp.Item(i).login, AddressOf menuUtilizadores_Click)
+            Dim item As MenuItem = menuUtilizadores.MenuItems.Add(utilTemp.Item(i).login, AddressOf menuUtilizadores_Click)
         Next
         ' Cria um item para limpar e loga adiciona-o ao menu
         Dim l As MenuItem = menuUtilizadores.MenuItems.Add(CStr(UT_LIMPAR), AddressOf menuUtilizadores_Click)

@@ -454,7 +454,7 @@ Partial Friend Class frmMovimentos
         Next
     End Sub
 
-    Private Sub chkCategorias_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCategorias.CheckedChanged
+    Private Sub chkCategorias_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCategorias.CheckedChanged
         If chkCategorias.CheckState = CheckState.Checked Then
             ' The string is only re-read when the box is ticked. Unticking keeps the last value.
             filtroCategorias = frmCategoria.Devolve()
@@ -464,7 +464,7 @@ Partial Friend Class frmMovimentos
 
     ''' <summary>A new date refilters while the dates box is ticked.</summary>
     Private Sub dtInicio_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtInicio.ValueChanged, dtFim.ValueChanged
-        If chkDatas.Checked Then chkDatas_CheckStateChanged(sender, e)
+        If chkDatas.Checked Then chkDatas_CheckedChanged(sender, e)
     End Sub
 
     Private Sub opcoesAlterarPass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles opcoesAlterarPass.Click
