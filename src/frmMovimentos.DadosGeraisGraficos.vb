@@ -5,7 +5,7 @@ Partial Friend Class frmMovimentos
 
     ''' <summary>
     ''' eventSender is used late-bound (Checked, Text), so it must be a menu item. The login goes
-    ''' into the current cell and the user ID into column 8.
+    ''' into the current cell and the user ID into the grid's GRID.ID column.
     ''' </summary>
     Public Sub menuUtilizadores_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Dim util As DSMovimentos.UtilizadoresRow
@@ -16,12 +16,11 @@ Partial Friend Class frmMovimentos
         End If
         ' caso o objectsender seja de limpar...
         If eventSender.Text.Equals(UT_LIMPAR) Then
-            ' Column 8 of the grid holds the user ID, and this is hard-coded here and below.
-            ' Reordering the grid columns breaks both branches.
+            ' The grid's hidden GRID.ID column holds the user ID, here and below.
             grdMovimentos.Item(grdMovimentos.CurrentCell) = System.DBNull.Value
             ' por lista derrepente pode estar vazio e assim zero
             ' e um utilizador...
-            grdMovimentos.Item(grdMovimentos.CurrentRowIndex, 8) = System.DBNull.Value
+            grdMovimentos.Item(grdMovimentos.CurrentRowIndex, GRID.ID) = System.DBNull.Value
             ' The cleared row counts as changed, as a chosen user does below.
             IdModificado(gConta.DVMovimentos.Item(grdMovimentos.CurrentRowIndex).Item("ID"))
             MudarMovimentosAlterados(True)
@@ -36,7 +35,7 @@ Partial Friend Class frmMovimentos
                 ' A login that matches no user leaves column 8 holding its old ID. If several
                 ' users match, the last one wins.
                 If util.login = eventSender.text Then
-                    grdMovimentos.Item(grdMovimentos.CurrentRowIndex, 8) = util.ID
+                    grdMovimentos.Item(grdMovimentos.CurrentRowIndex, GRID.ID) = util.ID
                 End If
             Next
             ' esta mudanca ao id da linha passa a estar modificado
