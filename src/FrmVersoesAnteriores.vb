@@ -142,7 +142,6 @@ Public Class FrmVersoesAnteriores
     Private Function PreencherBDActual() As Boolean
         Dim destino As New OleDbConnection(variaveis.CriaStringLigacao(Application.StartupPath & "\" & variaveis.nomeBD, variaveis.passBD))
         Dim cmd As OleDbCommand
-        Dim i As Integer
         Dim transaccao As OleDbTransaction = Nothing
         Try
             cmd = New OleDbCommand
@@ -162,7 +161,7 @@ Public Class FrmVersoesAnteriores
                 cmd.Parameters.AddWithValue("nib", dr("nib"))
                 cmd.Parameters.AddWithValue("descricao", dr("descrição"))
                 cmd.Parameters.AddWithValue("password", dr("password"))
-                i = cmd.ExecuteNonQuery()
+                cmd.ExecuteNonQuery()
             Next
 
             For Each dr As DataRow In dtTipos.Rows
@@ -174,7 +173,7 @@ Public Class FrmVersoesAnteriores
                 cmd.Parameters.AddWithValue("nivel0", dr("nivel0"))
                 cmd.Parameters.AddWithValue("nivel1", dr("nivel1"))
                 cmd.Parameters.AddWithValue("nivel2", dr("nivel2"))
-                i = cmd.ExecuteNonQuery()
+                cmd.ExecuteNonQuery()
             Next
 
             For Each dr As DataRow In dtUtilizadores.Rows
@@ -185,7 +184,7 @@ Public Class FrmVersoesAnteriores
                 cmd.Parameters.AddWithValue("conta", dr("conta"))
                 cmd.Parameters.AddWithValue("login", dr("login"))
                 cmd.Parameters.AddWithValue("nome", dr("nome"))
-                i = cmd.ExecuteNonQuery()
+                cmd.ExecuteNonQuery()
             Next
 
             For Each dr As DataRow In dtMovimentos.Rows
@@ -202,7 +201,7 @@ Public Class FrmVersoesAnteriores
                 cmd.Parameters.AddWithValue("debito", dr("debito"))
                 cmd.Parameters.AddWithValue("saldo", dr("saldo"))
                 cmd.Parameters.AddWithValue("categoria", dr("categoria"))
-                i = cmd.ExecuteNonQuery()
+                cmd.ExecuteNonQuery()
             Next
             transaccao.Commit()
 

@@ -79,15 +79,9 @@ Partial Public Class frmCategorias
     End Sub
     Private Sub tvCategorias_AfterCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvCategorias.AfterCheck
         Dim node As TreeNode
-        Dim Val As Boolean
-        If e.Node.Checked = True Then
-            Val = True
-        Else
-            Val = False
-        End If
         For Each node In e.Node.Nodes
             ' Each assignment raises AfterCheck again, so the whole subtree follows.
-            node.Checked = Val
+            node.Checked = e.Node.Checked
         Next
     End Sub
 

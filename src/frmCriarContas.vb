@@ -68,7 +68,6 @@ Public Class frmCriarContas
     End Sub
 
     Private Sub CriaConta()
-        Dim dba As New OleDb.OleDbDataAdapter
         Dim cmd As OleDbCommand
         Dim codigoconta As Int16
 

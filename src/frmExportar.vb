@@ -79,7 +79,6 @@ Public Class frmExportar
         Dim cmd As New OleDbCommand
         Dim dr As DataRowView
         Dim conta As Integer
-        Dim dt As DataTable
 
         Dim sProvider As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + path + ";Extended Properties=Excel 8.0"
         conn = New OleDbConnection(sProvider)

@@ -150,7 +150,6 @@ Public Class frmImportarMovimentos
     Private Sub btBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btBrowse.Click
 
         Dim OpenFileDialog1 As New System.Windows.Forms.OpenFileDialog()
-        Dim myStream As System.IO.Stream
         OpenFileDialog1.InitialDirectory = CurDir()
         OpenFileDialog1.Filter = recursos.GetString("frmImportarMovimentos.openFileDialog1.Filter")
         OpenFileDialog1.FilterIndex = 1

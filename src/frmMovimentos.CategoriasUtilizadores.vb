@@ -71,7 +71,6 @@ Partial Friend Class frmMovimentos
     End Sub
 
     Private Sub UtilizadoresAlteraDS()
-        Dim tempTable As DataTable = gConta.DS.Utilizadores.Clone
         'Redimensionar a tabela para ter o número exacto de nós
         nosTree = Array.CreateInstance(GetType(Integer), tvUtilizadores.GetNodeCount(True))
         nosTemp = 0
@@ -152,8 +151,6 @@ Partial Friend Class frmMovimentos
     'Variáveis usadas nas funções que movem os nós do TreeView para o DS
 
     Private Sub CategoriasAlteraDSTipos()
-        ' Tabela temporaria para criar linhas e obter o ID sem alterar a tabela
-        Dim tempTable As DataTable = gConta.DS.Tipos.Clone
         'Redimensionar a tabela para ter o número exacto de nós
         nosTree = Array.CreateInstance(GetType(Integer), tvCategorias.GetNodeCount(True))
         nosTemp = 0
@@ -488,10 +485,10 @@ Partial Friend Class frmMovimentos
         utilTemp.AcceptChanges()
         For i As Short = 0 To utilTemp.count - 1
             ' Cria um item e adiciona-o ao menu 
-            Dim item As MenuItem = menuUtilizadores.MenuItems.Add(utilTemp.Item(i).login, AddressOf menuUtilizadores_Click)
+            menuUtilizadores.MenuItems.Add(utilTemp.Item(i).login, AddressOf menuUtilizadores_Click)
         Next
         ' Cria um item para limpar e loga adiciona-o ao menu
-        Dim l As MenuItem = menuUtilizadores.MenuItems.Add(CStr(UT_LIMPAR), AddressOf menuUtilizadores_Click)
+        menuUtilizadores.MenuItems.Add(CStr(UT_LIMPAR), AddressOf menuUtilizadores_Click)
     End Sub
 
     Private Sub AlteraMenuUtilizadores(ByRef login As Object)
@@ -643,7 +640,7 @@ Partial Friend Class frmMovimentos
                 End If
                 ' Insere o codigo da tash na tabela de nosTree
                 nosTree.SetValue(lin.ID, nosTemp)
-                nosTemp = CShort((nosTemp + 1))
+                nosTemp += 1S
             Else
                 CategoriasPercorre(node.Nodes)
             End If

@@ -222,7 +222,6 @@ Partial Friend Class frmMovimentos
 
     Private Sub FazGraficoBarra(ByVal campo As String)
         Dim nome As String
-        Dim label1 As String
         Dim i As Short
         Dim campoAgrupado As String
         Dim dr As DataRow
